@@ -1,0 +1,67 @@
+Partial Class frmConfig
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnOk As System.Windows.Forms.Button
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents LblRealFrmCol As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents LblRealCurrCol As System.Windows.Forms.Label
+    Friend WithEvents LblRealVoltCol As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents LblRealGridCol As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents LblRealBackCol As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents LblRealVoltMin As System.Windows.Forms.Label
+    Friend WithEvents LblRealCurrMin As System.Windows.Forms.Label
+    Friend WithEvents LblRealVoltMid As System.Windows.Forms.Label
+    Friend WithEvents LblRealCurrMid As System.Windows.Forms.Label
+    Friend WithEvents LblRealCurrMax As System.Windows.Forms.Label
+    Friend WithEvents LblRealVoltMax As System.Windows.Forms.Label
+    Friend WithEvents LblRealVolt As System.Windows.Forms.Label
+    Friend WithEvents LblRealCurr As System.Windows.Forms.Label
+    Friend WithEvents Chart2 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents LblProgVoltMin As System.Windows.Forms.Label
+    Friend WithEvents LblProgCurrMin As System.Windows.Forms.Label
+    Friend WithEvents LblProgVoltMid As System.Windows.Forms.Label
+    Friend WithEvents LblProgCurrMid As System.Windows.Forms.Label
+    Friend WithEvents LblProgCurrMax As System.Windows.Forms.Label
+    Friend WithEvents LblProgVoltMax As System.Windows.Forms.Label
+    Friend WithEvents LblProgVolt As System.Windows.Forms.Label
+    Friend WithEvents LblProgCurr As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents LblProgFrmCol As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents LblProgCurrCol As System.Windows.Forms.Label
+    Friend WithEvents LblProgVoltCol As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents LblProgGridCol As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Chart1 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Friend WithEvents LblProgBackCol As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+
+    Friend WithEvents chkSoftCurrLim As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSoftCurrmin As System.Windows.Forms.TextBox
+    Friend WithEvents txtSoftCurrMAX As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+End Class

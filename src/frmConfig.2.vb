@@ -1,0 +1,229 @@
+Partial Public Class frmConfig
+    Inherits System.Windows.Forms.Form
+
+    Private Sub frmConfig_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        '変数宣言
+        'TCP/IP設定の格納インデックス取得用
+        Dim strTemp As String
+        Dim j As Int32
+        Dim p As Int32
+        Dim n As Int32
+        Dim k As Int32
+        Dim c As Int32
+
+        '-設定画面起動
+        'パラメータ取得
+        frmMain.GetConfig(cpConfig)
+
+        'ファイル保存-ファイル名入力
+        txtFilePath.Text = cpConfig.strFilePath
+        txtSampSec.Text = cpConfig.intSampSec.ToString
+
+        ' This copy keeps the stored period even after txtSampSec is edited.
+        hdnSampSec = cpConfig.intSampSec
+
+        'データ保存可否を反映
+        Select Case cpConfig.blnFileSave
+            'データ保存可能でないならば
+            Case False
+                ' The path, select button, sampling period and their labels are enabled only while
+                ' file saving is on.
+                chkFileSave.Checked = False
+                txtFilePath.Enabled = False
+                btnSelect.Enabled = False
+                Label7.Enabled = False
+                txtSampSec.Enabled = False
+                Label133.Enabled = False
+                Label135.Enabled = False
+            'データ保存可能であるならば
+            Case True
+                chkFileSave.Checked = True
+                txtFilePath.Enabled = True
+                btnSelect.Enabled = True
+                Label7.Enabled = True
+                txtSampSec.Enabled = True
+                Label133.Enabled = True
+                Label135.Enabled = True
+        End Select
+
+        'ソフトリミット
+        chkSoftVoltLim.Checked = My.Settings.Item("chkSoftVoltLim")
+        chkSoftCurrLim.Checked = My.Settings.Item("chkSoftCurrLim")
+        chkSoftPowLim.Checked = My.Settings.Item("chkSoftPowLim")
+        chkSoftResLim.Checked = My.Settings.Item("chkSoftResLim")
+
+        ' Each limit box is filled only when its Ena flag is set; otherwise it keeps whatever text
+        ' it already has. "F4" always shows four decimals, so 12.5 appears as "12.5000" with the
+        ' current culture's separator.
+        If CBool(My.Settings.Item("SoftVoltMAXEna")) = True Then
+
+            ' CType throws if the stored value cannot be converted to Decimal.
+            txtSoftVoltMAX.Text = CType(My.Settings.Item("SoftVoltMAX"), Decimal).ToString("F4")
+
+        Else
+
+        End If
+
+        If CBool(My.Settings.Item("SoftVoltminEna")) = True Then
+
+            txtSoftVoltmin.Text = CType(My.Settings.Item("SoftVoltmin"), Decimal).ToString("F4")
+
+        Else
+
+        End If
+
+        If CBool(My.Settings.Item("SoftCurrMAXEna")) = True Then
+
+            txtSoftCurrMAX.Text = CType(My.Settings.Item("SoftCurrMAX"), Decimal).ToString("F4")
+
+        Else
+
+        End If
+
+        If CBool(My.Settings.Item("SoftCurrminEna")) = True Then
+
+            txtSoftCurrmin.Text = CType(My.Settings.Item("SoftCurrmin"), Decimal).ToString("F4")
+
+        Else
+
+        End If
+
+        If CBool(My.Settings.Item("SoftPowMAXEna")) = True Then
+
+            txtSoftPowMAX.Text = CType(My.Settings.Item("SoftPowMAX"), Decimal).ToString("F4")
+
+        Else
+
+        End If
+
+        If CBool(My.Settings.Item("SoftPowminEna")) = True Then
+
+            txtSoftPowmin.Text = CType(My.Settings.Item("SoftPowmin"), Decimal).ToString("F4")
+
+        Else
+
+        End If
+
+        If CBool(My.Settings.Item("SoftResMAXEna")) = True Then
+
+            txtSoftResMAX.Text = CType(My.Settings.Item("SoftResMAX"), Decimal).ToString("F4")
+
+        Else
+
+        End If
+
+        If CBool(My.Settings.Item("SoftResminEna")) = True Then
+
+            txtSoftResmin.Text = CType(My.Settings.Item("SoftResmin"), Decimal).ToString("F4")
+
+        Else
+
+        End If
+
+
+        ' Each swatch label holds its colour in BackColor. The chart previews below copy from
+        ' these labels, so the labels must be set first.
+        LblProgFrmCol.BackColor = CType(My.Settings.Item("ProgFrmCol"), Color)
+        LblProgBackCol.BackColor = CType(My.Settings.Item("ProgBackCol"), Color)
+        LblProgGridCol.BackColor = CType(My.Settings.Item("ProgGridCol"), Color)
+        LblProgVoltCol.BackColor = CType(My.Settings.Item("ProgVoltCol"), Color)
+        LblProgCurrCol.BackColor = CType(My.Settings.Item("ProgCurrCol"), Color)
+        LblProgPowCol.BackColor = CType(My.Settings.Item("ProgPowCol"), Color)
+
+        LblRealFrmCol.BackColor = CType(My.Settings.Item("RealFrmCol"), Color)
+        LblRealBackCol.BackColor = CType(My.Settings.Item("RealBackCol"), Color)
+        LblRealGridCol.BackColor = CType(My.Settings.Item("RealGridCol"), Color)
+        LblRealVoltCol.BackColor = CType(My.Settings.Item("RealVoltCol"), Color)
+        LblRealCurrCol.BackColor = CType(My.Settings.Item("RealCurrCol"), Color)
+        LblRealPowCol.BackColor = CType(My.Settings.Item("RealPowCol"), Color)
+
+        strTemp = My.Settings.Item("TCPIPSettings").ToString
+        ' c and n are the first comma and first colon. They select the single-entry or multi-entry
+        ' path below.
+        c = strTemp.IndexOf(",")
+        n = strTemp.IndexOf(":")
+        p = 0
+        j = 0
+        '設定数だけ行を追加
+        dgvTCPSettings.RowCount = strTemp.Length - strTemp.Replace(",", "").Length + 1
+
+        '設定値に,が無い(初期値は無し)時の動作
+        If c = -1 Then
+            'IPアドレス、ポートを設定に反映
+            dgvTCPSettings.Item(0, 0).Value = strTemp.Substring(0, n)
+            ' Single entry: everything after the colon is the port. The value must contain a
+            ' colon; with none, n is -1 and Substring(0, n) throws.
+            dgvTCPSettings.Item(1, 0).Value = strTemp.Substring(n + 1, strTemp.Length - n - 1)
+        Else
+            ' The loop has no condition of its own and leaves only through Exit Do.
+            Do While 1
+                k = c + ",".Length
+                ' A trailing comma ends the loop before anything is written, so the row counted
+                ' for it stays empty.
+                If k >= strTemp.Length Then Exit Do
+
+                'IPアドレス、ポートを設定に反映
+                dgvTCPSettings.Item(0, j).Value = strTemp.Substring(p, c - p - (c - strTemp.IndexOf(":", p)))
+                ' Port is the text between that colon and comma c. For "a:1,b:2" this is
+                ' Substring(2, 1) = "1".
+                dgvTCPSettings.Item(1, j).Value = strTemp.Substring(strTemp.IndexOf(":", p) + 1, c - strTemp.IndexOf(":", p) - 1)
+                j = j + 1
+
+                ' With no comma after k, the rest of the string is the final host:port entry. It
+                ' is written to row j, and the loop ends.
+                If strTemp.IndexOf(",", k) = -1 Then
+                    dgvTCPSettings.Item(0, j).Value = strTemp.Substring(k, strTemp.Length - k - (strTemp.Length - strTemp.IndexOf(":", k)))
+                    dgvTCPSettings.Item(1, j).Value = strTemp.Substring(strTemp.IndexOf(":", k) + 1, strTemp.Length - strTemp.IndexOf(":", k) - 1)
+                    Exit Do
+                End If
+                ' The next entry starts just past the comma, which is the same position as k.
+                p = c + 1
+                '[,]文字位置取得
+                c = strTemp.IndexOf(",", k)
+            Loop
+        End If
+
+        'Chart背景色設定
+        Chart1.BackColor = LblProgFrmCol.BackColor
+        ' Only the minor grid lines take the grid colour; major grid lines are left unchanged.
+        Chart1.ChartAreas(0).BackColor = LblProgBackCol.BackColor
+        Chart1.ChartAreas(0).AxisX.MinorGrid.LineColor = LblProgGridCol.BackColor
+        Chart1.ChartAreas(0).AxisY.MinorGrid.LineColor = LblProgGridCol.BackColor
+
+        'Chart背景色設定
+        Chart2.BackColor = LblRealFrmCol.BackColor
+        Chart2.ChartAreas(0).BackColor = LblRealBackCol.BackColor
+        Chart2.ChartAreas(0).AxisX.MinorGrid.LineColor = LblRealGridCol.BackColor
+        Chart2.ChartAreas(0).AxisY.MinorGrid.LineColor = LblRealGridCol.BackColor
+
+        '背景色常時表示
+        ColorDialog1.FullOpen = True
+
+        ' Starts the window with focus on the tree.
+        TreeView1.Select()
+
+        'プログラムモード設定値ロード
+        progview_setting()
+        'リアルモード設定値ロード
+        realview_setting()
+
+        '2010/12/15　オートスケール切り替え シミュレーションモード対応
+        chkAutoScale.Checked = My.Settings.Item("ProgAutoScale")
+
+        '言語指定状況を反映
+        If CType(frmMain.blnMsgLng, Boolean) = True Then
+
+            rbtnJpn.Checked = True
+        Else
+
+            rbtnEng.Checked = True
+
+        End If
+
+        ' Every Text assignment above runs while this flag is still False. Any assignment moved
+        ' below this line runs with it True.
+        blnfrmLoadEnd = True     'TextChange内の動作の即時実行を止める
+
+    End Sub
+
+End Class

@@ -1,0 +1,62 @@
+Partial Class frmConfig
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtSoftVoltmin As System.Windows.Forms.TextBox
+    Friend WithEvents txtSoftVoltMAX As System.Windows.Forms.TextBox
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkFileSave As System.Windows.Forms.CheckBox
+    Friend WithEvents btnSelect As System.Windows.Forms.Button
+    Friend WithEvents txtFilePath As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents chkSoftVoltLim As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents chkSoftPowLim As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSoftPowmin As System.Windows.Forms.TextBox
+    Friend WithEvents txtSoftPowMAX As System.Windows.Forms.TextBox
+    Friend WithEvents chkProgPow As System.Windows.Forms.CheckBox
+    Friend WithEvents chkProgCurr As System.Windows.Forms.CheckBox
+    Friend WithEvents chkProgVolt As System.Windows.Forms.CheckBox
+    Friend WithEvents LblProgPowCol As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents chkRealPow As System.Windows.Forms.CheckBox
+    Friend WithEvents chkRealCurr As System.Windows.Forms.CheckBox
+    Friend WithEvents chkRealVolt As System.Windows.Forms.CheckBox
+    Friend WithEvents LblRealPowCol As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Public WithEvents dgvTCPSettings As System.Windows.Forms.DataGridView
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents LblProgPowMin As System.Windows.Forms.Label
+    Friend WithEvents LblProgPowMid As System.Windows.Forms.Label
+    Friend WithEvents LblProgPowMax As System.Windows.Forms.Label
+    Friend WithEvents LblProgPow As System.Windows.Forms.Label
+    Friend WithEvents LblRealPow As System.Windows.Forms.Label
+    Friend WithEvents LblRealPowMin As System.Windows.Forms.Label
+    Friend WithEvents LblRealPowMid As System.Windows.Forms.Label
+    Friend WithEvents LblRealPowMax As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkSoftResLim As System.Windows.Forms.CheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtSoftResmin As System.Windows.Forms.TextBox
+
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmControl
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmbAddr As System.Windows.Forms.ComboBox
+    Private WithEvents btnOutOff As System.Windows.Forms.Button
+    Private WithEvents btnOutOn As System.Windows.Forms.Button
+    Private WithEvents groupBox7 As System.Windows.Forms.GroupBox
+    Private WithEvents LblV3 As System.Windows.Forms.Label
+    Private WithEvents LblVoltLo As System.Windows.Forms.Label
+    Private WithEvents lblPopp As System.Windows.Forms.Label
+    Private WithEvents LblVoltUp As System.Windows.Forms.Label
+    Private WithEvents LblA1 As System.Windows.Forms.Label
+    Private WithEvents LblOcp As System.Windows.Forms.Label
+    Private WithEvents LblV1 As System.Windows.Forms.Label
+    Private WithEvents LblOvp As System.Windows.Forms.Label
+    Private WithEvents tabControl As System.Windows.Forms.TabControl
+    Private WithEvents tabPage1 As System.Windows.Forms.TabPage
+    Private WithEvents groupBox5 As System.Windows.Forms.GroupBox
+    Private WithEvents lblPreset As System.Windows.Forms.Label
+    Private WithEvents tabPage2 As System.Windows.Forms.TabPage
+    Private WithEvents label45 As System.Windows.Forms.Label
+    Private WithEvents label44 As System.Windows.Forms.Label
+    Private WithEvents btnPrgStop As System.Windows.Forms.Button
+    Private WithEvents btnPrgStart As System.Windows.Forms.Button
+    Private WithEvents btnPrgView As System.Windows.Forms.Button
+    Private WithEvents LblCurrUp As System.Windows.Forms.Label
+    Private WithEvents lblNopp As System.Windows.Forms.Label
+    Friend WithEvents Timer As System.Windows.Forms.Timer
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip2 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem22 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem32 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStripNull As System.Windows.Forms.ContextMenuStrip
+    Public WithEvents txtNocp As System.Windows.Forms.TextBox
+    Public WithEvents txtPopp As System.Windows.Forms.TextBox
+    Public WithEvents txtPocp As System.Windows.Forms.TextBox
+    Public WithEvents txtOvp As System.Windows.Forms.TextBox
+    Public WithEvents cmbEddProgMode As System.Windows.Forms.ComboBox
+    Public WithEvents txtEddProgCycle As System.Windows.Forms.TextBox
+    Public WithEvents txtNopp As System.Windows.Forms.TextBox
+    Public WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Private WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents chkProgStop As System.Windows.Forms.CheckBox
+    Private WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Private WithEvents Label2 As System.Windows.Forms.Label
+    Private WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtEddProgName As System.Windows.Forms.TextBox
+    Friend WithEvents txtUvl As System.Windows.Forms.TextBox
+End Class

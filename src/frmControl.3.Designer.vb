@@ -1,0 +1,55 @@
+Partial Class frmControl
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtLvl As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmbOpeMode As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Private WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtNpl As System.Windows.Forms.TextBox
+    Private WithEvents lblPpl As System.Windows.Forms.Label
+    Private WithEvents lblNpl As System.Windows.Forms.Label
+    Friend WithEvents txtPpl As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtNcl As System.Windows.Forms.TextBox
+    Friend WithEvents txtPcl As System.Windows.Forms.TextBox
+    Private WithEvents Label11 As System.Windows.Forms.Label
+    Private WithEvents Label12 As System.Windows.Forms.Label
+    Private WithEvents Label10 As System.Windows.Forms.Label
+    Private WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents rbtnVRangeL As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtnVRangeH As System.Windows.Forms.RadioButton
+    Friend WithEvents btnPrgDel As System.Windows.Forms.Button
+    Friend WithEvents cmbEddProgNum As System.Windows.Forms.ComboBox
+    Friend WithEvents txtPreset As System.Windows.Forms.TextBox
+    Private WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents cmbSelProgNum As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents rbtnCRangeL As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtnCRangeH As System.Windows.Forms.RadioButton
+    Friend WithEvents txtSelProgMode As System.Windows.Forms.TextBox
+    Friend WithEvents txtSelProgCycle As System.Windows.Forms.TextBox
+    Friend WithEvents txtSelProgName As System.Windows.Forms.TextBox
+    Private WithEvents Label20 As System.Windows.Forms.Label
+    Private WithEvents Label19 As System.Windows.Forms.Label
+    Private WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents btnPrgRegist As System.Windows.Forms.Button
+    Friend WithEvents cmbProgRows As System.Windows.Forms.ComboBox
+    Private WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents tabPage5 As TabPage
+    Private WithEvents Label27 As Label
+    Public WithEvents DataGridView2 As DataGridView
+    Private WithEvents Label28 As Label
+    Friend WithEvents txtEddProgName2 As TextBox
+    Public WithEvents cmbEddProgMode2 As System.Windows.Forms.ComboBox
+    Private WithEvents Label29 As Label
+    Public WithEvents txtEddProgCycle2 As TextBox
+End Class
