@@ -226,4 +226,13 @@ Partial Public Class frmConfig
 
     End Sub
 
+    ''' <summary>
+    ''' frmConfigTCP の結果を接続先一覧へ反映する。追加（blnTCPEdit = False）は行を足す。
+    ''' </summary>
+    Public Sub TCPIP_Set(ByVal intRow As Integer, ByVal strIp As String, ByVal strPort As String)
+        If blnTCPEdit = False Then intRow = dgvTCPSettings.Rows.Add()
+        dgvTCPSettings.Item(0, intRow).Value = strIp
+        dgvTCPSettings.Item(1, intRow).Value = strPort
+    End Sub
+
 End Class

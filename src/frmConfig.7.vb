@@ -8,11 +8,6 @@ Partial Public Class frmConfig
 
     ' 定数
 
-    ''' <summary>
-    ''' Upper bound for the sampling interval: UInt16.MaxValue, which is 65535. Larger entries are
-    ''' clamped to it, not rejected.
-    ''' </summary>
-    Private Const TIM_MEAS_MAX As Integer = UInt16.MaxValue
 
 #End Region
 

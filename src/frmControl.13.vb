@@ -1,13 +1,6 @@
 Partial Public Class frmControl
     Inherits System.Windows.Forms.Form
 
-    Public Enum AcdcStateNum As Integer
-        ACDC_STATE1 = &H0
-        ACDC_STATE2 = &H1
-        ACDC_STATE3 = &H2
-        ACDC_STATE4 = &H3
-    End Enum
-
 #Region "■ グリッドのローカル関数 ■"
 
 #Region "EventArgs を用いて、ユーザーが押したKeysを取得する"

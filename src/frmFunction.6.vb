@@ -4,13 +4,6 @@ Partial Public Class frmFunction
     '制御関数から読み出しステータスフラグの宣言
 
     'フォーム内の全てのコントロールの状態を記憶する配列
-    Dim arrayRcvFnc() As Integer          : 'かならず FrmFunction_LoadのRedim arrayFunction() As Integer の行で配列数を指定してから使用
-    ''' <summary>
-    ''' arrayRcvFnc holds the values read from the instrument, and arraySndFnc holds the values
-    ''' confirmed with Enter. Both are indexed by frmMain.SendStateNum, so a literal index used
-    ''' elsewhere must match the enum slot of the same parameter.
-    ''' </summary>
-    Dim arraySndFnc() As Integer          : 'かならず FrmFunction_LoadのRedim arrayFunction() As Integer の行で配列数を指定してから使用
 
     '各パラメータの単位の桁数を示す変数
 

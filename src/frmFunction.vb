@@ -42,6 +42,14 @@ Partial Public Class frmFunction
 
     Private Const QUERY_CMD As Integer = 0
     Private Const PARAM_SET_CMD As Integer = 1
+
+    ''' <summary>
+    ''' CommandType の値：Rcv = 読出し（QUERY_CMD）、Snd = 設定（PARAM_SET_CMD）
+    ''' </summary>
+    Private Enum CommandStatus As Integer
+        Rcv = QUERY_CMD
+        Snd = PARAM_SET_CMD
+    End Enum
     Private Const YLOCATION_MARGE As Integer = 30
 
     Private strFilePath As String

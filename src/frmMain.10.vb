@@ -418,6 +418,25 @@ Partial Public Class frmMain
     End Enum
 
     ''' <summary>
+    ''' 内部ステップ編集グリッド（DataGridView1）の列
+    ''' </summary>
+    Public Enum PROG_DGC
+        DATA_VOLT = 0           'Preset
+        DATA_TIME = 1           'Control Time
+        DATA_MODE = 2           'Control Type
+    End Enum
+
+    ''' <summary>
+    ''' プログラムの出力モード（cmbEddProgMode の SelectedIndex、MODE_CV..MODE_CR と同じ値）
+    ''' </summary>
+    Public Enum ProgramMode
+        VOLT_MODE = MODE_CV
+        CURR_MODE = MODE_CC
+        POW_MODE = MODE_CP
+        RES_MODE = MODE_CR
+    End Enum
+
+    ''' <summary>
     ''' A value type: copying cpConfig or passing it ByVal copies every field, so changes made to a
     ''' copy do not reach this form's setting.
     ''' </summary>

@@ -9,10 +9,6 @@ Imports System.Xml.XPath
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' &amp;HFFFF = 65535. It is also the byte count for each TCP receive.
-    ''' </summary>
-    Public Const PRG_LOOP_MAX As Integer = &HFFFF   '最大行数値
 
     '***************************************************************
     '　機能：共通ステータスバー表示（電圧範囲、電流範囲情報)

@@ -2,7 +2,6 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
 #Region " Class Variables "
-    Public Const WM_SETREDRAW As Integer = 11
 
 #End Region 'Class variables
 

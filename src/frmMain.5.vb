@@ -11,7 +11,6 @@ Imports System.Runtime.InteropServices.Marshal
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Public Const PRG_ROW_MAX As Integer = &HFFFFF   'プログラムステップメモリの総行数 - 1
 
 
     ''' <summary>
