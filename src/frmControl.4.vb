@@ -484,4 +484,37 @@ Partial Public Class frmControl
         txtPcl.BackColor = System.Drawing.Color.Yellow
     End Sub
 
+    ''' <summary>
+    ''' txtNcl / txtPpl / txtNpl：txtPcl_KeyDown と同じ。Enter で上下限に丸めて確定し、アラーム中は受け付けない
+    ''' </summary>
+    Private Sub txtNcl_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNcl.KeyDown
+        LimitBox_KeyDown(e, txtNcl, pspCtrl.dblNcl, pspCtrl.dblNcl_MAX, pspCtrl.dblNcl_min, pspCtrl.intNcl_Digit)
+    End Sub
+    Private Sub txtPpl_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPpl.KeyDown
+        LimitBox_KeyDown(e, txtPpl, pspCtrl.dblPpl, pspCtrl.dblPpl_MAX, pspCtrl.dblPpl_min, pspCtrl.intPpl_Digit)
+    End Sub
+    Private Sub txtNpl_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNpl.KeyDown
+        LimitBox_KeyDown(e, txtNpl, pspCtrl.dblNpl, pspCtrl.dblNpl_MAX, pspCtrl.dblNpl_min, pspCtrl.intNpl_Digit)
+    End Sub
+    Private Sub LimitBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNcl.TextChanged, txtPpl.TextChanged, txtNpl.TextChanged
+        CType(sender, TextBox).BackColor = System.Drawing.Color.Yellow
+    End Sub
+
+    Private Sub LimitBox_KeyDown(ByVal e As System.Windows.Forms.KeyEventArgs, ByVal txtBox As TextBox, ByRef dblValue As Double, ByVal dblMax As Double, ByVal dblMin As Double, ByVal intDigit As Integer)
+        Try
+            If e.KeyData = Keys.Enter Then
+                If Not frmMain.blnAlarmOccurring Then
+                    dblValue = Math.Min(Math.Max(CDbl(txtBox.Text), dblMin), dblMax)
+                End If
+                txtBox.Text = dblValue.ToString("F" & intDigit.ToString)
+                txtBox.BackColor = System.Drawing.SystemColors.Window
+            Else
+                txtBox.BackColor = System.Drawing.Color.Yellow
+            End If
+        Catch ex As Exception
+            txtBox.Text = dblValue.ToString("F" & intDigit.ToString)
+            txtBox.BackColor = System.Drawing.SystemColors.Window
+        End Try
+    End Sub
+
 End Class

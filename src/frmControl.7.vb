@@ -689,22 +689,56 @@ Partial Public Class frmControl
 
     ''' <summary>
     ''' Clamps the cycle count to 0..65535, e.g. "70000" becomes "65535". CLng rounds half to even,
-    ''' so "12.5" becomes "12" and "12.6" becomes "13".
+    ''' so "12.5" becomes "12" and "12.6" becomes "13". Without an argument it checks txtEddProgCycle.
     ''' </summary>
-    Public Sub TextBoxDataCheck()
+    Public Sub TextBoxDataCheck(Optional ByVal txtCycle As TextBox = Nothing)
+        If txtCycle Is Nothing Then txtCycle = txtEddProgCycle
         Try
             ' Text that is not numeric, or too big for a Long, throws and is replaced by "0".
-            If CLng(txtEddProgCycle.Text) > 65535 Then
-                txtEddProgCycle.Text = 65535.ToString
-            ElseIf CLng(txtEddProgCycle.Text) < 0 Then
-                txtEddProgCycle.Text = "0"
+            If CLng(txtCycle.Text) > 65535 Then
+                txtCycle.Text = 65535.ToString
+            ElseIf CLng(txtCycle.Text) < 0 Then
+                txtCycle.Text = "0"
             Else
-                txtEddProgCycle.Text = CLng(txtEddProgCycle.Text).ToString
+                txtCycle.Text = CLng(txtCycle.Text).ToString
 
             End If
         Catch ex As Exception
-            txtEddProgCycle.Text = "0"
+            txtCycle.Text = "0"
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' 繰返し回数（内部・外部ステップ編集）：Enter とフォーカス移動で 0～65535 に丸める。
+    ''' 外部ステップ選択中は、実行が読む txtSelProgCycle へも反映する（rbtnInternal_CheckedChanged と同じ）
+    ''' </summary>
+    Private Sub txtEddProgCycle_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtEddProgCycle.KeyDown, txtEddProgCycle2.KeyDown
+        If e.KeyData = Keys.Enter Then txtEddProgCycle_LostFocus(sender, e)
+    End Sub
+    Private Sub txtEddProgCycle_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtEddProgCycle.LostFocus, txtEddProgCycle2.LostFocus
+        TextBoxDataCheck(CType(sender, TextBox))
+        If sender Is txtEddProgCycle2 AndAlso rbtnExternal.Checked Then
+            txtSelProgCycle.Text = txtEddProgCycle2.Text
+            txtSelProgCycle.BackColor = SystemColors.Window
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 繰返し回数（プログラム運転）：変更は黄色。Enter で 0～65535 に丸め、内部ステップは pspCtrl.intLoop へ
+    ''' （Timer が OUTP:PROG:LOOP を送る）。アラーム中は受け付けない
+    ''' </summary>
+    Private Sub txtSelProgCycle_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtSelProgCycle.TextChanged
+        txtSelProgCycle.BackColor = System.Drawing.Color.Yellow
+    End Sub
+    Private Sub txtSelProgCycle_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtSelProgCycle.KeyDown
+        If e.KeyData <> Keys.Enter Then Exit Sub
+        If frmMain.blnAlarmOccurring Then
+            txtSelProgCycle.Text = pspCtrl.intLoop.ToString("F0")
+        Else
+            TextBoxDataCheck(txtSelProgCycle)
+            If rbtnInternal.Checked Then pspCtrl.intLoop = CInt(txtSelProgCycle.Text)
+        End If
+        txtSelProgCycle.BackColor = SystemColors.Window
     End Sub
 
 End Class

@@ -686,6 +686,20 @@ Partial Public Class frmControl
         If intDevAddr <> (cmbAddr.SelectedIndex + 1) Then cmbAddr.SelectedIndex = intDevAddr - 1
     End Sub
 
+    ''' <summary>
+    ''' 接続先の切り替え：選んだ接続先へ再接続する（前回の接続先は intPreDevAddr に残す）。初期化中は戻す
+    ''' </summary>
+    Private Sub cmbAddr_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAddr.SelectionChangeCommitted
+        If intDevAddr = (cmbAddr.SelectedIndex + 1) Then Exit Sub
+        If frmMain.intAppStat = frmMain.AppStateNum.APP_INIT Then
+            cmbAddr.SelectedIndex = intDevAddr - 1
+            Exit Sub
+        End If
+        intPreDevAddr = intDevAddr
+        intDevAddr = cmbAddr.SelectedIndex + 1
+        frmMain.Reconnect()
+    End Sub
+
     Public Sub cmbAddr_Enab_True()
         cmbAddr.Enabled = True
     End Sub

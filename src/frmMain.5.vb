@@ -306,6 +306,7 @@ Partial Public Class frmMain
                     Dim CmdSnd As String = sendReq.Cmd & vbCrLf
                     '送信状態設定
                     ssnStat = sendReq.State
+                    strSndCmd = sendReq.Cmd
                     If ssnStat = SendStateNum.REQ_IDN Then
                         ' REQ_IDN gets 4 retries, so at most 5 sends before going offline; every
                         ' other command gets up to 6 sends.

@@ -339,7 +339,7 @@ Partial Public Class frmMain
 
     ' + side power limit
     Public Sub SetPpl(ByVal ppl As Double)
-        pspPS(intDevAddr).dblPcl = ppl
+        pspPS(intDevAddr).dblPpl = ppl
 
         '基本、V1.6.0以前の処理をそのまま使う
         '  ただし、V1.6.0のコンボボックス設定切替機能が設定されているときはそれを優先
@@ -356,7 +356,7 @@ Partial Public Class frmMain
 
     ' - side power limit
     Public Sub SetNpl(ByVal npl As Double)
-        pspPS(intDevAddr).dblNcl = npl
+        pspPS(intDevAddr).dblNpl = npl
 
         '基本、V1.6.0以前の処理をそのまま使う
         '  ただし、V1.6.0のコンボボックス設定切替機能が設定されているときはそれを優先

@@ -1569,6 +1569,10 @@ Partial Public Class frmMain
     ''' </summary>
     Private ssnStat As SendStateNum
     ''' <summary>
+    ''' 送信中のコマンド文字列（応答が問い合わせの答えか設定の応答かを見分ける）
+    ''' </summary>
+    Private strSndCmd As String = ""
+    ''' <summary>
     ''' The measurement cycle starts at REQ_MEAS_VOLT rather than at the enum's zero value.
     ''' </summary>
     Private ssnMeas As SendStateNum = SendStateNum.REQ_MEAS_VOLT
