@@ -556,9 +556,9 @@ Partial Public Class frmControl
         Dim intRow As Integer
 
         Try
-            ' Only cells actually changed by the user are checked; the new row and unchanged cells
-            ' pass.
-            If e.RowIndex = grid.NewRowIndex OrElse Not grid.IsCurrentCellDirty Then
+            ' Only cells being edited are checked; the new row and cells not edited pass. Edit mode
+            ' is tested because Mono never sets IsCurrentCellDirty.
+            If e.RowIndex = grid.NewRowIndex OrElse Not grid.IsCurrentCellInEditMode Then
                 Exit Sub
             End If
 
