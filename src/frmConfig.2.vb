@@ -235,4 +235,104 @@ Partial Public Class frmConfig
         dgvTCPSettings.Item(1, intRow).Value = strPort
     End Sub
 
+    '----- 追加：新しい行として frmConfigTCP を開く -----
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        blnTCPEdit = False
+        frmConfigTCP.ShowDialog()
+    End Sub
+
+    '----- 編集：選択行を frmConfigTCP に渡して開く -----
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        blnTCPEdit = True
+        With dgvTCPSettings.CurrentRow
+            frmConfigTCP.TCPIPSetting_Edit(.Index, .Cells(0).Value, .Cells(1).Value)
+        End With
+        frmConfigTCP.ShowDialog()
+    End Sub
+
+    '----- 削除：選択行を消す（起動時は先頭の接続先を使うので、最後の1行は残す） -----
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        If dgvTCPSettings.RowCount > 1 Then dgvTCPSettings.Rows.RemoveAt(dgvTCPSettings.CurrentRow.Index)
+    End Sub
+
+    ''' <summary>
+    ''' OK：Load が読んだ設定をすべて書き戻して保存し、動作中のプログラムへ渡してから閉じる。
+    ''' 接続先一覧は次回起動時（InitializeSequence）から使われる。
+    ''' </summary>
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
+        Dim strTemp As String
+        'ShowWav の番号（0=V 1=A 2=W 3=A+W 4=V+W 5=V+A 6=全部）を V=1,A=2,W=4 の和で引く
+        Dim intWav() As Integer = {0, 0, 1, 5, 2, 4, 3, 6}
+
+        'ファイル保存
+        cpConfig.strFilePath = txtFilePath.Text
+        cpConfig.intSampSec = hdnSampSec
+        cpConfig.blnFileSave = chkFileSave.Checked
+        frmMain.SetConfig(cpConfig)
+        My.Settings.FilePath = cpConfig.strFilePath
+        My.Settings.SampSec = cpConfig.intSampSec
+        My.Settings.FileSave = cpConfig.blnFileSave
+
+        'ソフトリミット（空欄はその側を無効にし、範囲の端の値を入れる）
+        For Each s As String In {"Volt", "Curr", "Pow", "Res"}
+            My.Settings("chkSoft" & s & "Lim") = CType(Me.Controls.Find("chkSoft" & s & "Lim", True)(0), CheckBox).Checked
+            For Each m As String In {"MAX", "min"}
+                strTemp = Me.Controls.Find("txtSoft" & s & m, True)(0).Text
+                My.Settings("Soft" & s & m & "Ena") = (strTemp <> "")
+                My.Settings("Soft" & s & m) = If(strTemp = "", If(m = "MAX", SW_LIMIT_MAX, SW_LIMIT_MIN), CDbl(strTemp))
+            Next
+        Next
+
+        'TCP/IP設定（ip:port,ip:port）
+        strTemp = ""
+        For j As Integer = 0 To dgvTCPSettings.RowCount - 1
+            strTemp &= If(j = 0, "", ",") & dgvTCPSettings.Item(0, j).Value & ":" & dgvTCPSettings.Item(1, j).Value
+        Next
+        My.Settings.TCPIPSettings = strTemp
+
+        'ビューアの色（色見本の BackColor）と表示波形、オートスケール
+        For Each v As String In {"Prog", "Real"}
+            For Each c As String In {"Frm", "Back", "Grid", "Volt", "Curr", "Pow"}
+                My.Settings(v & c & "Col") = Me.Controls.Find("Lbl" & v & c & "Col", True)(0).BackColor
+            Next
+        Next
+        My.Settings.ProgShowWav = intWav(If(chkProgVolt.Checked, 1, 0) + If(chkProgCurr.Checked, 2, 0) + If(chkProgPow.Checked, 4, 0))
+        My.Settings.RealShowWav = intWav(If(chkRealVolt.Checked, 1, 0) + If(chkRealCurr.Checked, 2, 0) + If(chkRealPow.Checked, 4, 0))
+        My.Settings.ProgAutoScale = chkAutoScale.Checked
+
+        '言語
+        My.Settings.MsgLng = rbtnJpn.Checked
+        My.Settings.Save()
+
+        '動作中のプログラムへ反映
+        With frmMain.SWLimit
+            .blnSoftVoltLim = My.Settings.chkSoftVoltLim
+            .dblSoftVoltMAX = My.Settings.SoftVoltMAX
+            .dblSoftVoltmin = My.Settings.SoftVoltmin
+            .blnSoftCurrLim = My.Settings.chkSoftCurrLim
+            .dblSoftCurrMAX = My.Settings.SoftCurrMAX
+            .dblSoftCurrmin = My.Settings.SoftCurrmin
+            .blnSoftPowLim = My.Settings.chkSoftPowLim
+            .dblSoftPowMAX = My.Settings.SoftPowMAX
+            .dblSoftPowmin = My.Settings.SoftPowmin
+            .blnSoftResLim = My.Settings.chkSoftResLim
+            .dblSoftResMAX = My.Settings.SoftResMAX
+            .dblSoftResmin = My.Settings.SoftResmin
+        End With
+        frmMain.blnMsgLng = My.Settings.MsgLng
+        frmMain.ToolStripStatusLabel1_change()
+        frmControl.SWLimit_Property_check()
+        '開いているビューアだけ色を反映する（既定インスタンスは作らない）
+        For Each f As Form In Application.OpenForms
+            If TypeOf f Is frmProgView OrElse TypeOf f Is frmRealTimeViewer Then CObj(f).Color_Set()
+        Next
+
+        Me.Close()
+    End Sub
+
+    '----- キャンセル：保存せずに閉じる -----
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
 End Class

@@ -173,4 +173,14 @@ Partial Public Class frmConfig
 
     End Sub
 
+    Private Sub chkFileSave_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkFileSave.CheckedChanged
+        ' Load と同じ組み合わせを、データ保存の有無に合わせて有効／無効にする
+        txtFilePath.Enabled = chkFileSave.Checked
+        btnSelect.Enabled = chkFileSave.Checked
+        Label7.Enabled = chkFileSave.Checked
+        txtSampSec.Enabled = chkFileSave.Checked
+        Label133.Enabled = chkFileSave.Checked
+        Label135.Enabled = chkFileSave.Checked
+    End Sub
+
 End Class

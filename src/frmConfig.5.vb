@@ -18,6 +18,11 @@ Partial Public Class frmConfig
 
     End Sub
 
+    Private Sub TreeView1_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
+        ' ツリーがタブの見出しを覆っているので、ページはここで切り替える（ノードの並びは TabPage1～5 と同じ）
+        TabControl1.SelectedIndex = e.Node.Index
+    End Sub
+
 #Region "Soft limits"
 
     Private Sub chkSoftVoltLim_CheckedChanged_1(sender As Object, e As EventArgs) Handles chkSoftVoltLim.CheckedChanged
