@@ -162,16 +162,17 @@ Partial Public Class frmControl
         txtPpl.Text = pspCtrl.dblPpl.ToString("F" & pspCtrl.intPpl_Digit.ToString)
         txtNpl.Text = pspCtrl.dblNpl.ToString("F" & pspCtrl.intNpl_Digit.ToString)
 
-        ' True selects the high range, and False selects the low range.
+        ' True selects the high range, and False selects the low range. Checked is set as well, since
+        ' under Mono Select() only moves the focus.
         If pspCtrl.blnVRange = True Then
-            rbtnVRangeH.Select()
+            rbtnVRangeH.Select() : rbtnVRangeH.Checked = True
         Else
-            rbtnVRangeL.Select()
+            rbtnVRangeL.Select() : rbtnVRangeL.Checked = True
         End If
         If pspCtrl.blnCRange = True Then
-            rbtnCRangeH.Select()
+            rbtnCRangeH.Select() : rbtnCRangeH.Checked = True
         Else
-            rbtnCRangeL.Select()
+            rbtnCRangeL.Select() : rbtnCRangeL.Checked = True
         End If
         '2017.07.07
         txtPreset.BackColor = System.Drawing.SystemColors.Window
@@ -276,5 +277,13 @@ Partial Public Class frmControl
             Return cp
         End Get
     End Property
+
+    ''' <summary>
+    ''' 終了時：Mono の DataGridView は破棄のとき行を一行ずつ消すため、1048576 行の DataGridView2 では
+    ''' 終了が終わらない。破棄の前にフォームから外す（プロセスの終了で解放される）
+    ''' </summary>
+    Private Sub frmControl_Closed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Closed
+        DataGridView2.Parent.Controls.Remove(DataGridView2)
+    End Sub
 
 End Class

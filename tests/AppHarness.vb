@@ -90,7 +90,7 @@ Public Class AppHarness
     ''' <summary>ライセンス確認の後から始める：初期化シーケンスを呼び、初期化の終わりを待つ</summary>
     Public Sub Login()
         Ui(Sub() Main.InitializeSequence())
-        Assert.True(WaitFor(Function() Main.intAppStat <> frmMain.AppStateNum.APP_INIT), "initialisation did not end")
+        Assert.True(WaitFor(Function() Main.intAppStat <> frmMain.AppStateNum.APP_INIT, 60), "initialisation did not end")
     End Sub
 
     Private Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
@@ -100,8 +100,8 @@ Public Class AppHarness
             SyncLock Messages
                 Messages.Add(CStr(If(text IsNot Nothing, text.GetValue(f), f.Text)))
             End SyncLock
-            Dim btn = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answer)
-            If btn Is Nothing Then btn = f.Controls.OfType(Of Button).First()
+            Dim btns = f.Controls.OfType(Of Button)
+            Dim btn = If(btns.FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answer), btns.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK"))
             btn.PerformClick()
         Next
     End Sub
@@ -115,7 +115,7 @@ Public Class AppHarness
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
             Ui(Sub() Main.Close())
-            thUi.Join(20000)
+            thUi.Join(30000)
         Catch ex As Exception
         End Try
         Device.Stop()

@@ -64,7 +64,7 @@ Public Class ControlTests
         Using app As New AppHarness()
             app.Login()
             Dim high = app.Ui(Function() Ctl.pspCtrl.dblVolt_MAX)
-            app.Ui(Sub() Ctl.rbtnVRangeL.Checked = True)
+            app.Ui(Sub() Ctl.rbtnVRangeL.PerformClick())
             Assert.True(app.WaitFor(Function() app.Device("VOLT:RANG") = 0))
             Assert.True(app.WaitFor(Function() Ctl.pspCtrl.dblVolt_MAX = app.Device.Settings("VOLT").Max AndAlso Ctl.pspCtrl.dblVolt_MAX < high))
             Assert.False(app.Ui(Function() Ctl.pspCtrl.blnVRange))
