@@ -10,7 +10,7 @@ Public Class DeviceServer
     ''' <summary>The identity the control program checks (model check and function-file check).</summary>
     Public Const DefaultIdentity As String = "TORTENO,RZ-X-SIM,00000001,1.00"
 
-    ' Status word 1: alarms (bits 0-2), limit flags (8-12), output, program run, regulation mode.
+    ' Status word 1: alarms (bits 0-2, with the option; without it they go to word 4), limit flags (8-12), output, program run, regulation mode.
     Public Const AlarmOvp As UInteger = &H1UI
     Public Const AlarmOcp As UInteger = &H2UI
     Public Const AlarmOpp As UInteger = &H4UI
@@ -602,7 +602,7 @@ Public Class DeviceServer
     Private Function BuildStatus() As UInteger()
         Dim v, i, p As Double, flags As UInteger
         Compute(v, i, p, flags)
-        Dim w1 As UInteger = AlarmBits Or flags
+        Dim w1 As UInteger = If(OptionValue <> 0UI, AlarmBits, 0UI) Or flags
         If Output Then
             w1 = w1 Or StatusOutput
             Dim mode As Integer = CInt(Settings("OUTP:MODE").Value)
@@ -610,7 +610,9 @@ Public Class DeviceServer
         End If
         If _Running Then w1 = w1 Or StatusRunning
         Dim w2 As UInteger = If(OptionValue <> 0UI AndAlso Not Standby(), StatusReady, 0UI)
-        Return {w1, w2, 0UI, 0UI}
+        ' Without the option (old 10 kW model) the trips are read from word 4: Vout_OVP, Iout_F_OCP, Iout_OPP.
+        Dim w4 As UInteger = If(OptionValue <> 0UI, 0UI, (AlarmBits And AlarmOvp) * &H1000000UI Or (AlarmBits And AlarmOcp) * &H400000UI Or (AlarmBits And AlarmOpp) * &H80000UI)
+        Return {w1, w2, 0UI, w4}
     End Function
 
     ''' <summary>Advances a running program by the clock, then trips the protections if exceeded.</summary>
