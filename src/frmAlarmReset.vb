@@ -12,9 +12,10 @@ Public Class frmAlarmReset
         frmMain.chkAlarm.Checked = False
     End Sub
 
-    ' Alarm Clear
+    ' Alarm Clear（モニタの警報表示も戻す）
     Private Sub btnAlarmClear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAlarmClear.Click
         frmMain.SetAlmCle()
+        frmMonitor.ClearlblMode()
         Me.Close()
     End Sub
 
