@@ -10,6 +10,8 @@ Public Class frmFreeCmd
 
         Try
             If e.KeyData = Keys.Enter Then
+                ' 空の入力は送らない（装置は空行に応答せず、再送の末に通信断になる）
+                If Trim(txtSend.Text) = "" Then Exit Sub
                 ' Leading and trailing spaces are trimmed before sending, but the log below
                 ' records the text as typed.
                 frmMain.SetFreeCmd(Trim(txtSend.Text))
