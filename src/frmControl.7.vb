@@ -724,11 +724,11 @@ Partial Public Class frmControl
     End Sub
 
     ''' <summary>
-    ''' 繰返し回数（プログラム運転）：変更は黄色。Enter で 0～65535 に丸め、内部ステップは pspCtrl.intLoop へ
+    ''' 繰返し回数（プログラム運転）：入力中の変更は黄色。Enter で 0～65535 に丸め、内部ステップは pspCtrl.intLoop へ
     ''' （Timer が OUTP:PROG:LOOP を送る）。アラーム中は受け付けない
     ''' </summary>
     Private Sub txtSelProgCycle_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtSelProgCycle.TextChanged
-        txtSelProgCycle.BackColor = System.Drawing.Color.Yellow
+        If txtSelProgCycle.Focused Then txtSelProgCycle.BackColor = System.Drawing.Color.Yellow
     End Sub
     Private Sub txtSelProgCycle_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtSelProgCycle.KeyDown
         If e.KeyData <> Keys.Enter Then Exit Sub
