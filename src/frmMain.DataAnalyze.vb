@@ -132,6 +132,22 @@ Partial Public Class frmMain
                     pspPS(intDevAddr).dblMeasCurr = dbl
                 Case SendStateNum.REQ_MEAS_POW
                     pspPS(intDevAddr).dblMeasPow = PowUnit(dbl)
+                    ' 電力が一巡の最後：開いているリアルタイムビューアへ V/I/P を 1 点渡し、5 点（約 1 秒）ごとに描画させる
+                    If IsOpen("frmRealTimeViewer") Then
+                        With frmRealTimeViewer
+                            .dblVoltProt(.intArraySetCnt) = pspPS(intDevAddr).dblMeasVolt
+                            .dblCurrProt(.intArraySetCnt) = pspPS(intDevAddr).dblMeasCurr
+                            .dblPowProt(.intArraySetCnt) = pspPS(intDevAddr).dblMeasPow
+                            .intArraySetCnt += 1
+                            If .intArraySetCnt = 5 Then
+                                .intArraySetCnt = 0
+                                .dblVoltProt.CopyTo(.dblVoltProtCopy, 0)
+                                .dblCurrProt.CopyTo(.dblCurrProtCopy, 0)
+                                .dblPowProt.CopyTo(.dblPowProtCopy, 0)
+                                .viewerReady.Set()
+                            End If
+                        End With
+                    End If
                 Case SendStateNum.REQ_MEAS_STAT
                     ' "XXXXXXXX,XXXXXXXX,..."：8桁16進のワード（MeasFile は文字列のまま記録する）
                     Dim strWord() As String = str.Split(","c)

@@ -45,7 +45,10 @@ Public Class frmProgView
         Return s.Length - s.Replace(c.ToString(), "").Length
     End Function
 
-    Private Declare Function SendMessage Lib "user32.dll" (ByVal hWnd As HandleRef, ByVal msg As Int32, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
+    ' Declare は名前の完全一致で探すので Mono では EntryPointNotFoundException になる。frmImport と同じ DllImport の形にする
+    <DllImport("user32.dll", EntryPoint:="SendMessage")>
+    Private Shared Function SendMessage(ByVal hWnd As HandleRef, ByVal msg As Int32, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
+    End Function
 
     Private Const WM_SETREDRAW As Integer = &HB
 

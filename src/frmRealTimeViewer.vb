@@ -6,41 +6,44 @@ Public Class frmRealTimeViewer
 
     Dim intProtcnt As Integer
 
-    Dim seriesVolt As Series
-    Dim seriesCurr As Series
-    Dim seriesPow As Series
+    ' 名前は凡例・ツールチップに出る。Series_Change は電力を "Power" で探す
+    Dim seriesVolt As New Series("Voltage")
+    Dim seriesCurr As New Series("Current")
+    Dim seriesPow As New Series("Power")
 
     'Elapsed time
     Dim lngmeasTime As Long
     Dim ts As TimeSpan
 
     'Max&min
-    Dim dblMaxVolt As Double
-    Dim dblMinVolt As Double
-    Dim dblMaxCurr As Double
-    Dim dblMinCurr As Double
-    Dim dblMaxPow As Double
-    Dim dblMinPow As Double
+    '（閉じるときに保存した範囲を読み戻す）
+    Dim dblMaxVolt As Double = My.Settings.RealScaleMAXV
+    Dim dblMinVolt As Double = My.Settings.RealScaleminV
+    Dim dblMaxCurr As Double = My.Settings.RealScaleMAXC
+    Dim dblMinCurr As Double = My.Settings.RealScaleminC
+    Dim dblMaxPow As Double = My.Settings.RealScaleMAXP
+    Dim dblMinPow As Double = My.Settings.RealScaleminP
 
     'Format
-    Dim strFormat As String
+    Dim strFormat As String = "0.0"
 
-    Dim ChartArea1 As ChartArea
-    Dim ChartArea2 As ChartArea
-    Dim StripLine1 As StripLine
-    Dim StripLine2 As StripLine
-    Dim StripLine3 As StripLine
+    Dim ChartArea1 As New ChartArea
+    Dim ChartArea2 As New ChartArea
+    Dim StripLine1 As New StripLine
+    Dim StripLine2 As New StripLine
+    Dim StripLine3 As New StripLine
     Dim intProtInt As Integer
 
-    Public dblVoltProt() As Double
-    Public dblCurrProt() As Double
-    Public dblPowProt() As Double
-    Public dblVoltProtCopy() As Double
-    Public dblCurrProtCopy() As Double
-    Public dblPowProtCopy() As Double
+    ' 計測値 5 点分（frmMain.DataAnalyze が詰め、5 点そろうと Copy へ写して viewerReady をセットする）
+    Public dblVoltProt(4) As Double
+    Public dblCurrProt(4) As Double
+    Public dblPowProt(4) As Double
+    Public dblVoltProtCopy(4) As Double
+    Public dblCurrProtCopy(4) As Double
+    Public dblPowProtCopy(4) As Double
 
     Public intArraySetCnt As Integer
-    Public viewerReady As Threading.ManualResetEvent
+    Public viewerReady As New Threading.ManualResetEvent(False)
 
     Dim intIndLine As Integer
     Private Const WM_SETREDRAW As Integer = &HB
@@ -417,7 +420,8 @@ Public Class frmRealTimeViewer
             If frmMain.intAppStat = frmMain.AppStateNum.APP_PROGRAM_RUN Then
 
                 ' ts is shown unrounded, so this label can carry fractions of a second that the
-                ' other two drop.
+                ' other two drop. 経過時間はモニタが frmMain.tspnElapsedTime に求めている。
+                ts = frmMain.tspnElapsedTime
                 StripLine1.Text = ts.ToString()
                 ' Time half a window back. The labels count five points per second: a window of
                 ' intProtInt points spans intProtInt / 5 seconds. Example: ts = 00:02:00 at 10
