@@ -279,11 +279,12 @@ Partial Public Class frmControl
     End Property
 
     ''' <summary>
-    ''' 終了時：Mono の DataGridView は破棄のとき行を一行ずつ消すため、1048576 行の DataGridView2 では
-    ''' 終了が終わらない。破棄の前にフォームから外す（プロセスの終了で解放される）
+    ''' 終了時：Mono の DataGridView は破棄のとき行を一行ずつ消して番号を振り直すため、1048576 行の
+    ''' DataGridView2 では終了が終わらない。破棄の前に Mono の行リスト（list）を空にする（.NET には無く何もしない）
     ''' </summary>
     Private Sub frmControl_Closed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Closed
-        DataGridView2.Parent.Controls.Remove(DataGridView2)
+        Dim fiRows = GetType(DataGridViewRowCollection).GetField("list", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If fiRows IsNot Nothing Then fiRows.SetValue(DataGridView2.Rows, New ArrayList)
     End Sub
 
 End Class
