@@ -85,22 +85,29 @@ Partial Public Class frmMain
                 End If
             Else
                 ' フォーマットが異なる場合、立ち上げない
-                If blnMsgLng = True Then
-                    MessageBox.Show("ライセンスキーが正しく認識できませんでした。" & vbCrLf & _
-                                    "誤認識の恐れがある場合は、お手数ですが弊社までご連絡ください。",
-                                    Me.GetType.Assembly.GetName.Name,
-                                    MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Else
-                    MessageBox.Show("Your License Key is incorrect." & vbCrLf & _
-                                    "If there is any possibility of false detection, please contact us.",
-                                    Me.GetType.Assembly.GetName.Name,
-                                    MessageBoxButtons.OK, MessageBoxIcon.Error)
-                End If
+                MsgLicenseKeyIncorrect()
 
                 intAppStat = AppStateNum.APP_OFFLINE        ' ソフトウェアの状態変更   
             End If
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' ライセンスキーが正しくない旨の表示（起動時の確認と、キー入力画面の OK）
+    ''' </summary>
+    Public Sub MsgLicenseKeyIncorrect()
+        If blnMsgLng = True Then
+            MessageBox.Show("ライセンスキーが正しく認識できませんでした。" & vbCrLf & _
+                            "誤認識の恐れがある場合は、お手数ですが弊社までご連絡ください。",
+                            Me.GetType.Assembly.GetName.Name,
+                            MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            MessageBox.Show("Your License Key is incorrect." & vbCrLf & _
+                            "If there is any possibility of false detection, please contact us.",
+                            Me.GetType.Assembly.GetName.Name,
+                            MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
     End Sub
 
     ''' <summary>

@@ -40,17 +40,7 @@ Public Class frmLicenseKey
         Dim strKey As String = txtKey.Text.Trim
 
         If KeyCheck(strKey) = False Then
-            If frmMain.blnMsgLng = True Then
-                MessageBox.Show("ライセンスキーが正しく認識できませんでした。" & vbCrLf & _
-                                "誤認識の恐れがある場合は、お手数ですが弊社までご連絡ください。",
-                                Me.GetType.Assembly.GetName.Name,
-                                MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Else
-                MessageBox.Show("Your License Key is incorrect." & vbCrLf & _
-                                "If there is any possibility of false detection, please contact us.",
-                                Me.GetType.Assembly.GetName.Name,
-                                MessageBoxButtons.OK, MessageBoxIcon.Error)
-            End If
+            frmMain.MsgLicenseKeyIncorrect()
             Exit Sub
         End If
 
