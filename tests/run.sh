@@ -1,16 +1,16 @@
 #!/usr/bin/env bash
 # テストのビルドと実行（Mono + Xvfb）。README の「テスト」コマンド
 # 各テストは本物のフォーム（外部ステップ表は 1048576 行）を作るので、メモリを抑えるためにクラスごとにプロセスを分ける。
-# 引数（例：-method 名前）を渡すと、その一回だけ実行する。
+# 引数（例：-method 名前）を渡すと、その一回だけ実行する。保存される設定（user.config）はプロセスごとに一時フォルダへ。
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build WindowsApplication.Tests.vbproj -v q -nologo -clp:ErrorsOnly
 runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -name xunit.console.exe | head -1)
 out=$(mktemp)
-export MONO_IOMAP=all XDG_DATA_HOME=$(mktemp -d) XDG_CONFIG_HOME=$(mktemp -d)
+export MONO_IOMAP=all
 if [ $# -gt 0 ]; then runs=("$*"); else runs=($(grep -ho "^Public Class [A-Za-z]*Tests" *.vb | awk '{print "-class WindowsApplication.Tests." $3}' | tr ' ' '#')); fi
 set +e
-xvfb-run -a -s "-screen 0 1400x900x24" bash -c 'rc=0; r=$1; shift; for a in "$@"; do mono "$r" bin/Debug/net48/WindowsApplication.Tests.dll -parallel none -noshadow ${a//#/ } || rc=1; done; exit $rc' run "$runner" "${runs[@]}" | tee "$out"
+xvfb-run -a -s "-screen 0 1400x900x24" bash -c 'rc=0; r=$1; shift; for a in "$@"; do XDG_DATA_HOME=$(mktemp -d) XDG_CONFIG_HOME=$(mktemp -d) mono "$r" bin/Debug/net48/WindowsApplication.Tests.dll -parallel none -noshadow ${a//#/ } || rc=1; done; exit $rc' run "$runner" "${runs[@]}" | tee "$out"
 rc=${PIPESTATUS[0]}
 set -e
 # 締めの一行：N passed, N failed
