@@ -150,6 +150,8 @@ Public Class ViewerTests
 
     <Fact>
     Public Sub Configuration_OpensWithItsPreviewCharts()
+        ' Mono は触れていない設定を空で保存し、次の起動で色が Empty（透明）になって Load が止まる（別の問題）。先のテストの保存に左右されないよう色を入れる
+        AppHarness.Settings.ProgFrmCol = Color.PowderBlue : AppHarness.Settings.RealFrmCol = Color.WhiteSmoke
         Using app As New AppHarness()
             app.Login()
             app.Ui(Sub() app.Main.tsmiConfig.PerformClick())
