@@ -51,6 +51,7 @@ Public Class AlarmTests
             app.Login()
             app.Ui(Sub() AppHarness.Member(Of Button)(AppHarness.Forms.frmControl, "btnOutOn").PerformClick())
             Assert.True(app.WaitFor(Function() Mode() = "OCP" AndAlso AppHarness.Forms.frmAlarmReset.Visible))
+            Assert.True(app.WaitFor(Function() app.MessageSeen("OCP")))
             Assert.Equal(DeviceStub.DeviceServer.AlarmOcp, device.AlarmBits)
         End Using
     End Sub
