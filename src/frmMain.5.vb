@@ -315,6 +315,26 @@ Partial Public Class frmMain
                         intRetry = 5
                     End If
                     Do While True
+                        ' Timeout per command kind: 10 for *IDN?, 2000 for program transfer and
+                        ' range commands, SW_MANU_SWEEP (100) for the rest.
+                        If ssnStat = SendStateNum.REQ_IDN Then
+                            blnRcvTimeOut = False
+                            tmMagange.lngTmo = 10
+                        ElseIf ssnStat = SendStateNum.SET_PROG_PRE OrElse ssnStat = SendStateNum.SET_PROG OrElse
+                            ssnStat = SendStateNum.SET_PROG_DEL OrElse ssnStat = SendStateNum.SET_VOLT_RANG OrElse
+                            ssnStat = SendStateNum.SET_CURR_RANG OrElse ssnStat = SendStateNum.SET_PROG_ROW OrElse
+                            ssnStat = SendStateNum.REQ_PROG OrElse ssnStat = SendStateNum.REQ_PROG_SEL Then
+                            blnRcvTimeOut = False
+                            tmMagange.lngTmo = 2000
+                        Else
+                            blnRcvTimeOut = False
+                            tmMagange.lngTmo = SW_MANU_SWEEP
+                        End If
+
+                        ' The wait ends only when another thread sets receiveDone; blnRcvTimeOut,
+                        ' cleared just above, then decides below between retrying and going on. Both are
+                        ' armed before the send, so a reply that comes back at once is not lost.
+                        receiveDone.Reset()
                         ' Exceptions from BeginSend are dropped, so a send that throws still goes
                         ' on to the reply wait and retry count below.
                         Try
@@ -345,25 +365,6 @@ Partial Public Class frmMain
                             Exit Do
                         End If
 
-                        ' Timeout per command kind: 10 for *IDN?, 2000 for program transfer and
-                        ' range commands, SW_MANU_SWEEP (100) for the rest.
-                        If ssnStat = SendStateNum.REQ_IDN Then
-                            blnRcvTimeOut = False
-                            tmMagange.lngTmo = 10
-                        ElseIf ssnStat = SendStateNum.SET_PROG_PRE OrElse ssnStat = SendStateNum.SET_PROG OrElse
-                            ssnStat = SendStateNum.SET_PROG_DEL OrElse ssnStat = SendStateNum.SET_VOLT_RANG OrElse
-                            ssnStat = SendStateNum.SET_CURR_RANG OrElse ssnStat = SendStateNum.SET_PROG_ROW OrElse
-                            ssnStat = SendStateNum.REQ_PROG OrElse ssnStat = SendStateNum.REQ_PROG_SEL Then
-                            blnRcvTimeOut = False
-                            tmMagange.lngTmo = 2000
-                        Else
-                            blnRcvTimeOut = False
-                            tmMagange.lngTmo = SW_MANU_SWEEP
-                        End If
-
-                        ' The wait ends only when another thread sets receiveDone; blnRcvTimeOut,
-                        ' cleared just above, then decides below between retrying and going on.
-                        receiveDone.Reset()
                         'タイムアウト待ち
                         receiveDone.WaitOne()
 
