@@ -605,10 +605,13 @@ Partial Public Class frmControl
                 Else
                     DataGridView1.Item(intCol, intRow).Value = Nothing
                 End If
-            Else
+            ElseIf Not blnInCellDataCheck Then
+                ' Mono はセルに同じ値を入れ直してもこのイベントを起こすため、CellDataCheck が入れた値では呼び直さない
+                blnInCellDataCheck = True
                 Me.intCol = intCol
                 Me.intRow = intRow
                 Call CellDataCheck()
+                blnInCellDataCheck = False
             End If
         End If
         ' Skipped while a paste or delete has blnProgUpdate set; those handlers call Check_Prog

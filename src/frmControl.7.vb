@@ -736,7 +736,11 @@ Partial Public Class frmControl
             txtSelProgCycle.Text = pspCtrl.intLoop.ToString("F0")
         Else
             TextBoxDataCheck(txtSelProgCycle)
-            If rbtnInternal.Checked Then pspCtrl.intLoop = CInt(txtSelProgCycle.Text)
+            If rbtnInternal.Checked Then
+                pspCtrl.intLoop = CInt(txtSelProgCycle.Text)
+                ' モニタの繰返し回数（分母）も合わせる。0 は cmbSelProgNum_Change と同じく "Loop"
+                frmMain.txtMonProgCycle = If(pspCtrl.intLoop = 0, "Loop", txtSelProgCycle.Text)
+            End If
         End If
         txtSelProgCycle.BackColor = SystemColors.Window
     End Sub

@@ -208,6 +208,7 @@ Partial Public Class frmControl
     Public blnCheckCell As Boolean = True 'CheckCell関数内のCase Elseで１回のみ発動の制御も
 
     Private blnDownCtrV As Boolean = False 'ProgValueDialogで使う
+    Private blnInCellDataCheck As Boolean = False 'DataGridView1_CellValueChanged から CellDataCheck を実行中
 
     '-----------------------------------------------------------------------------------------------------
     '定数定義

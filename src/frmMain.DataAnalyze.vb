@@ -206,11 +206,12 @@ Partial Public Class frmMain
                 Case SendStateNum.SET_PROG_DEL
                     EnqueSend("OUTP:PROG:REG? " & strSndCmd.Substring(strSndCmd.LastIndexOf(" "c) + 1) & ",0", SendStateNum.REQ_PROG)
                 Case SendStateNum.SET_PROG_ROW
-                    ' 装置は全プログラムを削除する：行数とプログラムを読み直す
+                    ' 装置は全プログラムを削除する：行数とプログラム、選択中の番号（番号の一覧が作り直される）を読み直す
                     EnqueSend("OUTP:PROG:ROW?", SendStateNum.REQ_PROG_ROW)
                     For i As Integer = 0 To 19
                         EnqueSend("OUTP:PROG:REG? " & i & ",0", SendStateNum.REQ_PROG)
                     Next
+                    EnqueSend("OUTP:PROG:SEL?", SendStateNum.REQ_PROG_SEL)
 
                 ' 設定の応答
                 Case SendStateNum.SET_UVL
