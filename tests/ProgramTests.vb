@@ -46,18 +46,25 @@ Public Class ProgramTests
 
     ''' <summary>メニューを選び、開いたファイルダイアログ（Mono）にファイル名を入れて開く／保存を押す</summary>
     Private Shared Sub FileMenu(ByVal item As ToolStripMenuItem, ByVal path As String)
-        Dim t As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "DialogForm")
-                               If f Is Nothing Then Return
-                               t.Stop()
-                               Dim dlg = Field(f, "owner")
-                               CType(Field(dlg, "fileNameComboBox"), ComboBox).Text = path
-                               CType(Field(dlg, "openSaveButton"), Button).PerformClick()
-                           End Sub
-        t.Start()
+        Dim old = Application.OpenForms.Cast(Of Form).ToList(), c As Control = Ctl, done As Boolean
+        Dim answer As Action = Sub()
+                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "DialogForm" AndAlso x.Visible AndAlso Not old.Contains(x))
+                                   If f Is Nothing OrElse done Then Return
+                                   Dim dlg = Field(f, "owner")
+                                   CType(Field(dlg, "fileNameComboBox"), ComboBox).Text = path
+                                   CType(Field(dlg, "openSaveButton"), Button).PerformClick()
+                               End Sub
+        Call New Thread(Sub()
+                            Do Until done
+                                Thread.Sleep(100)
+                                Try
+                                    If Not done Then c.BeginInvoke(answer)
+                                Catch ex As InvalidOperationException
+                                End Try
+                            Loop
+                        End Sub) With {.IsBackground = True}.Start()
         item.PerformClick()
-        t.Dispose()
+        done = True
     End Sub
 
     ''' <summary>一時フォルダに行を書いた .csv</summary>
@@ -93,7 +100,7 @@ Public Class ProgramTests
             app.Device.ClearLog()
             app.Answer = "Yes"
             app.Ui(Click("btnPrgRegist"))
-            Assert.True(app.MessageSeen("over the Rated Value"))
+            Assert.True(app.MessageSeen("over the Rated Value") OrElse app.MessageSeen("装置定格を超えた"))
             Assert.DoesNotContain(app.Device.Received(), Function(c) c.StartsWith("OUTP:PROG:REG "))
         End Using
     End Sub
@@ -117,12 +124,12 @@ Public Class ProgramTests
             Assert.Contains("p.csv", app.Ui(Function() app.Main.Text))
             app.Ui(Sub() app.Main.tsmiNewInt.PerformClick())
             Assert.Equal(",,", app.Ui(Function() Row(0)))
+            app.Answer = "No"
             app.Ui(Sub() FileMenu(app.Main.tsmiOpenInt, path))
             Assert.Equal("20.0000,2.00,SWEEP", app.Ui(Function() Row(1)))
             Assert.Equal("file", app.Ui(Function() Ctl.txtEddProgName.Text))
-            app.Answer = "No"
             app.Ui(Sub() FileMenu(app.Main.tsmiOpenInt, bad))
-            Assert.True(app.WaitFor(Function() app.MessageSeen("is format error")))
+            Assert.True(app.WaitFor(Function() app.MessageSeen("is format error") OrElse app.MessageSeen("フォーマットが不正")))
         End Using
     End Sub
 
@@ -222,7 +229,7 @@ Public Class ProgramTests
         device.Programs(3).Body(0) = 9
         Using app As New AppHarness(device)
             app.Login()
-            Assert.True(app.WaitFor(Function() app.MessageSeen("Program Data No.4")))
+            Assert.True(app.WaitFor(Function() app.MessageSeen("Program Data No.4") OrElse app.MessageSeen("プログラムデータNo.4")))
             Assert.Equal(3, device.Received().Count(Function(c) c = "OUTP:PROG:REG? 3,0"))
         End Using
     End Sub
