@@ -15,7 +15,8 @@ Partial Public Class frmControl
     Private WithEvents btnStandby As System.Windows.Forms.Button
     Private WithEvents btnStartUp As System.Windows.Forms.Button
 
-    Public Shared intApplicationChecked As Integer = 0
+    ' 測定ログのサンプリング条件（2:常時、3:出力ON中）。設定する箇所が無いため 3 とする
+    Public Shared intApplicationChecked As Integer = 3
     Public Shared intTabControlSelectedtIndex As Integer = 0
     Public Shared intProgEnd2 As Integer = 0
 
