@@ -591,6 +591,8 @@ Partial Public Class frmControl
         Dim intCol As Integer = DataGridView1.CurrentCellAddress.X
         Dim intRow As Integer = DataGridView1.CurrentCellAddress.Y
 
+        ' 測定データのインポート中（frmImport が立てる）は何もしない
+        If blnCellValueChangeDisable Then Exit Sub
         If blnDownCtrV = False Then
             If intCol = -1 Or intRow = -1 Then Exit Sub
 

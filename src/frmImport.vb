@@ -121,6 +121,9 @@ Public Class frmImport
 
                 'delimiter の種別を調べる
                 If r_cnt = 0 Then
+                    ' BOM 付き（UTF-8 の測定ログ）は StreamReader が BOM を読み飛ばすので、その分から数える
+                    cur_byte_count = sr.CurrentEncoding.GetPreamble().Length
+                    rowIndex(0) = New CMyData(cur_byte_count)
                     If tmp.Contains(Chr(9)) Then
                         delimiter = Chr(9)
                     Else
@@ -334,8 +337,7 @@ Public Class frmImport
 
     Private Sub frmImport_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
-        ' This cancels only the close that follows a rejected OK click. The flag is reset here, so
-        ' Cancel or the close box still work afterwards.
+        ' btnOK は DialogResult を持たず閉じてよい時だけ設定するので、bOKButtonCancel は常に False
         e.Cancel = bOKButtonCancel
         bOKButtonCancel = False
 
@@ -720,11 +722,8 @@ Public Class frmImport
 
         Dim oldCurs As Cursor
 
-        ' btnOK has DialogResult.OK, so the form starts closing after this handler returns. The
-        ' flag stays True on every early return below, and FormClosing then cancels that close so
-        ' the dialog stays open. Any path that should let the dialog close must set it back to
-        ' False.
-        bOKButtonCancel = True
+        ' 閉じてよい経路でだけ DialogResult を設定する（ボタンに DialogResult があると、Mono では
+        ' Click より先にフォームが閉じ、FormClosed が rowIndex と mmf を捨てる）。早期 Return では開いたまま
 
         '各条件に1つでも不備があれば、ボタンを押しても処理を行わずにメソッドを抜ける
         If StartRow = -1 Then
@@ -839,8 +838,8 @@ Public Class frmImport
                     MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
 
-                ' The close is no longer cancelled, so the dialog closes after the error message.
-                bOKButtonCancel = False
+                ' DialogResult を設定するので、エラーメッセージの後に閉じる
+                Me.DialogResult = DialogResult.OK
                 Return
 
             Else                                     '外部ステップ（ウインドウ）からのインポート
@@ -855,7 +854,7 @@ Public Class frmImport
                     MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
 
-                bOKButtonCancel = False
+                Me.DialogResult = DialogResult.OK
                 Return
             End If
 
@@ -876,7 +875,7 @@ Public Class frmImport
         End If
         Cursor.Current = oldCurs
 
-        bOKButtonCancel = False
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 
