@@ -7,7 +7,7 @@ Public Class DataTests
         End Get
     End Property
 
-    ''' <summary>ログを有効にして起動し、20 V で出力を数サンプリング周期 ON にしてから OFF にする。ログの全行と、出力中の計測値を返す</summary>
+    ''' <summary>ログを有効にして起動し、20 V で出力を数サンプリング周期 ON にしてから OFF にする。出力中の安定した行と計測値を返す</summary>
     Private Shared Function MakeLog(ByVal app As AppHarness, ByVal dir As String, ByRef file As String, ByRef meas As Double()) As String()
         AppHarness.Settings.FileSave = True
         AppHarness.Settings.FilePath = dir
@@ -20,12 +20,16 @@ Public Class DataTests
         app.Ui(Sub() AppHarness.TypeEnter(Ctl, "txtPreset", "20"))
         Assert.True(app.WaitFor(Function() app.Device("VOLT") = 20))
         app.Ui(Sub() AppHarness.Member(Of Button)(Ctl, "btnOutOn").PerformClick())
-        Assert.True(app.WaitFor(Function() IO.Directory.GetFiles(dir).Length = 1 AndAlso IO.File.ReadAllLines(IO.Directory.GetFiles(dir)(0)).Length >= 4))
+        ' 出力 ON 直後の行はポーリングが追いつく前の値のことがあるので、モニタに電力が出た後の 2 行目から見る
+        Assert.True(app.WaitFor(Function() AppHarness.Member(Of Label)(AppHarness.Forms.frmMonitor, "lblMeasPow").Text = "0.040"))
+        Dim lines = Function() If(IO.Directory.GetFiles(dir).Length = 0, {""}, IO.File.ReadAllLines(IO.Directory.GetFiles(dir)(0)))
+        Dim skip = lines().Length + 1
+        Assert.True(app.WaitFor(Function() lines().Length >= skip + 2))
         meas = app.Device.Measure()
+        file = IO.Directory.GetFiles(dir)(0)
+        MakeLog = lines().Skip(skip).ToArray()
         app.Ui(Sub() AppHarness.Member(Of Button)(Ctl, "btnOutOff").PerformClick())
         Assert.True(app.WaitFor(Function() app.Main.intAppStat = frmMain.AppStateNum.APP_OUTPUT_OFF))
-        file = IO.Directory.GetFiles(dir)(0)
-        Return IO.File.ReadAllLines(file)
     End Function
 
     <Fact>
@@ -33,11 +37,10 @@ Public Class DataTests
         Dim dir = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
         Using app As New AppHarness()
             Dim file As String = Nothing, m As Double() = Nothing
-            Dim lines = MakeLog(app, dir, file, m)
+            Dim rows = MakeLog(app, dir, file, m)
             Assert.Matches("^\d{8}_\d{6}_0001\.csv$", IO.Path.GetFileName(file))
-            Assert.Equal("Address,Time,Elapsed Time,Running Position,Number of Repetition,Voltage,Current,Power,Output Mode,Status1,Status2,Status3,Status4", lines(0))
-            ' 最初の行は出力 ON の 0.1 秒後で、まだポーリングが値を更新していないことがある
-            For Each row In lines.Skip(2)
+            Assert.Equal("Address,Time,Elapsed Time,Running Position,Number of Repetition,Voltage,Current,Power,Output Mode,Status1,Status2,Status3,Status4", IO.File.ReadAllLines(file)(0))
+            For Each row In rows
                 Dim f = row.Split(","c)
                 Assert.Equal({"127.0.0.1", "--", "--", "--", "CV"}, {f(0), f(2), f(3), f(4), f(8)})
                 Assert.Equal({m(0), m(1), m(2)}, {CDbl(f(5)), CDbl(f(6)), CDbl(f(7))})
@@ -45,8 +48,9 @@ Public Class DataTests
                 Assert.Matches("^0x[0-9A-F]{8}$", f(12))
             Next
             ' 出力 OFF の後は書かない
+            Dim count = IO.File.ReadAllLines(file).Length
             Thread.Sleep(1500)
-            Assert.Equal(lines.Length, IO.File.ReadAllLines(file).Length)
+            Assert.Equal(count, IO.File.ReadAllLines(file).Length)
         End Using
     End Sub
 
@@ -89,7 +93,8 @@ Public Class DataTests
         Using app As New AppHarness()
             Dim file As String = Nothing, m As Double() = Nothing
             ' 2 行目からの電圧欄（6 列目）
-            Dim volts = MakeLog(app, dir, file, m).Skip(1).Select(Function(l) CDbl(l.Split(","c)(5))).ToArray()
+            MakeLog(app, dir, file, m)
+            Dim volts = IO.File.ReadAllLines(file).Skip(1).Select(Function(l) CDbl(l.Split(","c)(5))).ToArray()
             Dim n = volts.Length
             Import(app, "tsmiImpMeasDataInt", file, "2")
             app.Ui(Sub()
