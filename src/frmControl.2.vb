@@ -15,7 +15,8 @@ Partial Public Class frmControl
     Private WithEvents btnStandby As System.Windows.Forms.Button
     Private WithEvents btnStartUp As System.Windows.Forms.Button
 
-    Public Shared intApplicationChecked As Integer = 0
+    ' 測定ログのサンプリング条件（2:常時、3:出力ON中）。設定する箇所が無いため 3 とする
+    Public Shared intApplicationChecked As Integer = 3
     Public Shared intTabControlSelectedtIndex As Integer = 0
     Public Shared intProgEnd2 As Integer = 0
 
@@ -162,16 +163,17 @@ Partial Public Class frmControl
         txtPpl.Text = pspCtrl.dblPpl.ToString("F" & pspCtrl.intPpl_Digit.ToString)
         txtNpl.Text = pspCtrl.dblNpl.ToString("F" & pspCtrl.intNpl_Digit.ToString)
 
-        ' True selects the high range, and False selects the low range.
+        ' True selects the high range, and False selects the low range. Checked is set as well, since
+        ' under Mono Select() only moves the focus.
         If pspCtrl.blnVRange = True Then
-            rbtnVRangeH.Select()
+            rbtnVRangeH.Select() : rbtnVRangeH.Checked = True
         Else
-            rbtnVRangeL.Select()
+            rbtnVRangeL.Select() : rbtnVRangeL.Checked = True
         End If
         If pspCtrl.blnCRange = True Then
-            rbtnCRangeH.Select()
+            rbtnCRangeH.Select() : rbtnCRangeH.Checked = True
         Else
-            rbtnCRangeL.Select()
+            rbtnCRangeL.Select() : rbtnCRangeL.Checked = True
         End If
         '2017.07.07
         txtPreset.BackColor = System.Drawing.SystemColors.Window
@@ -276,5 +278,14 @@ Partial Public Class frmControl
             Return cp
         End Get
     End Property
+
+    ''' <summary>
+    ''' 終了時：Mono の DataGridView は破棄のとき行を一行ずつ消して番号を振り直すため、1048576 行の
+    ''' DataGridView2 では終了が終わらない。破棄の前に Mono の行リスト（list）を空にする（.NET には無く何もしない）
+    ''' </summary>
+    Private Sub frmControl_Closed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Closed
+        Dim fiRows = GetType(DataGridViewRowCollection).GetField("list", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If fiRows IsNot Nothing Then fiRows.SetValue(DataGridView2.Rows, New ArrayList)
+    End Sub
 
 End Class

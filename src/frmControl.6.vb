@@ -591,6 +591,8 @@ Partial Public Class frmControl
         Dim intCol As Integer = DataGridView1.CurrentCellAddress.X
         Dim intRow As Integer = DataGridView1.CurrentCellAddress.Y
 
+        ' 測定データのインポート中（frmImport が立てる）は何もしない
+        If blnCellValueChangeDisable Then Exit Sub
         If blnDownCtrV = False Then
             If intCol = -1 Or intRow = -1 Then Exit Sub
 
@@ -605,10 +607,13 @@ Partial Public Class frmControl
                 Else
                     DataGridView1.Item(intCol, intRow).Value = Nothing
                 End If
-            Else
+            ElseIf Not blnInCellDataCheck Then
+                ' Mono はセルに同じ値を入れ直してもこのイベントを起こすため、CellDataCheck が入れた値では呼び直さない
+                blnInCellDataCheck = True
                 Me.intCol = intCol
                 Me.intRow = intRow
                 Call CellDataCheck()
+                blnInCellDataCheck = False
             End If
         End If
         ' Skipped while a paste or delete has blnProgUpdate set; those handlers call Check_Prog

@@ -132,6 +132,22 @@ Partial Public Class frmMain
                     pspPS(intDevAddr).dblMeasCurr = dbl
                 Case SendStateNum.REQ_MEAS_POW
                     pspPS(intDevAddr).dblMeasPow = PowUnit(dbl)
+                    ' 電力が一巡の最後：開いているリアルタイムビューアへ V/I/P を 1 点渡し、5 点（約 1 秒）ごとに描画させる
+                    If IsOpen("frmRealTimeViewer") Then
+                        With frmRealTimeViewer
+                            .dblVoltProt(.intArraySetCnt) = pspPS(intDevAddr).dblMeasVolt
+                            .dblCurrProt(.intArraySetCnt) = pspPS(intDevAddr).dblMeasCurr
+                            .dblPowProt(.intArraySetCnt) = pspPS(intDevAddr).dblMeasPow
+                            .intArraySetCnt += 1
+                            If .intArraySetCnt = 5 Then
+                                .intArraySetCnt = 0
+                                .dblVoltProt.CopyTo(.dblVoltProtCopy, 0)
+                                .dblCurrProt.CopyTo(.dblCurrProtCopy, 0)
+                                .dblPowProt.CopyTo(.dblPowProtCopy, 0)
+                                .viewerReady.Set()
+                            End If
+                        End With
+                    End If
                 Case SendStateNum.REQ_MEAS_STAT
                     ' "XXXXXXXX,XXXXXXXX,..."：8桁16進のワード（MeasFile は文字列のまま記録する）
                     Dim strWord() As String = str.Split(","c)
@@ -206,11 +222,12 @@ Partial Public Class frmMain
                 Case SendStateNum.SET_PROG_DEL
                     EnqueSend("OUTP:PROG:REG? " & strSndCmd.Substring(strSndCmd.LastIndexOf(" "c) + 1) & ",0", SendStateNum.REQ_PROG)
                 Case SendStateNum.SET_PROG_ROW
-                    ' 装置は全プログラムを削除する：行数とプログラムを読み直す
+                    ' 装置は全プログラムを削除する：行数とプログラム、選択中の番号（番号の一覧が作り直される）を読み直す
                     EnqueSend("OUTP:PROG:ROW?", SendStateNum.REQ_PROG_ROW)
                     For i As Integer = 0 To 19
                         EnqueSend("OUTP:PROG:REG? " & i & ",0", SendStateNum.REQ_PROG)
                     Next
+                    EnqueSend("OUTP:PROG:SEL?", SendStateNum.REQ_PROG_SEL)
 
                 ' 設定の応答
                 Case SendStateNum.SET_UVL
