@@ -129,8 +129,7 @@ Public Class ExternalProgramTests
             Assert.True(app.WaitFor(Function() Monitor(app, "lblMeasVolt") = "5.000"))
             Assert.True(app.WaitFor(Function() Monitor(app, "lblPrgLoop") = "2 / 2"))
             Assert.True(app.WaitFor(Function() app.Main.intAppStat = frmMain.AppStateNum.APP_OUTPUT_OFF AndAlso Not app.Device.Output))
-            ' 受け取った設定値：同じ値の続きは一つにまとめる
-            ' 受け取った設定値（同じ値の続きは一つに）：回ごとに 5 V、10 V へのランプ、2 V
+            ' 受け取った設定値（同じ値の続きは一つに）：回ごとに 5 V、10 V へ上がるランプ、2 V
             Dim sent = app.Device.Received().Where(Function(c) c.StartsWith("VOLT ") OrElse c.StartsWith("OUTP ")).ToList()
             Assert.Equal("OUTP 0", sent.Last(Function(c) c.StartsWith("OUTP ")))
             Dim volts = sent.Take(sent.LastIndexOf("OUTP 0")).Where(Function(c) c.StartsWith("VOLT ")).Select(Function(c) Val(c.Substring(5))).ToList()
