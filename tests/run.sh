@@ -10,8 +10,8 @@ out=$(mktemp)
 export MONO_IOMAP=all
 if [ $# -gt 0 ]; then runs=("$*"); else runs=($(grep -ho "^Public Class [A-Za-z]*Tests" *.vb | awk '{print "-class WindowsApplication.Tests." $3}' | tr ' ' '#')); fi
 set +e
-xvfb-run -a -s "-screen 0 1400x900x24" bash -c 'rc=0; r=$1; shift; for a in "$@"; do XDG_DATA_HOME=$(mktemp -d) XDG_CONFIG_HOME=$(mktemp -d) mono "$r" bin/Debug/net48/WindowsApplication.Tests.dll -parallel none -noshadow ${a//#/ } || rc=1; done; exit $rc' run "$runner" "${runs[@]}" | tee "$out"
-rc=${PIPESTATUS[0]}
+for a in "${runs[@]}"; do XDG_DATA_HOME=$(mktemp -d) XDG_CONFIG_HOME=$(mktemp -d) xvfb-run -a -s "-screen 0 1400x900x24" mono "$runner" bin/Debug/net48/WindowsApplication.Tests.dll -parallel none -noshadow ${a//#/ } || echo "FAILED: $a"; done | tee "$out"
+rc=0; grep -q "^FAILED: " "$out" && rc=1
 set -e
 # 締めの一行：N passed, N failed
 awk '/Total: [0-9]+/ { gsub(",", ""); for (i = 1; i <= NF; i++) { if ($i == "Total:") t += $(i+1); if ($i == "Errors:") e += $(i+1); if ($i == "Failed:") f += $(i+1); if ($i == "Skipped:") s += $(i+1) } }
