@@ -10,7 +10,7 @@ out=$(mktemp)
 export MONO_IOMAP=all
 if [ $# -gt 0 ]; then runs=("$*"); else runs=($(grep -ho "^Public Class [A-Za-z]*Tests" *.vb | awk '{print "-class WindowsApplication.Tests." $3}' | tr ' ' '#')); fi
 set +e
-for a in "${runs[@]}"; do XDG_DATA_HOME=$(mktemp -d) XDG_CONFIG_HOME=$(mktemp -d) xvfb-run -a -s "-screen 0 1400x900x24" mono "$runner" bin/Debug/net48/WindowsApplication.Tests.dll -parallel none -noshadow ${a//#/ } || echo "FAILED: $a"; done | tee "$out"
+for a in "${runs[@]}"; do XDG_DATA_HOME=$(mktemp -d) XDG_CONFIG_HOME=$(mktemp -d) xvfb-run -a -n $((100 + RANDOM % 800)) -s "-screen 0 1400x900x24" mono "$runner" bin/Debug/net48/WindowsApplication.Tests.dll -parallel none -noshadow ${a//#/ } || echo "FAILED: $a"; done | tee "$out"
 rc=0; grep -q "^FAILED: " "$out" && rc=1
 set -e
 # 締めの一行：N passed, N failed
