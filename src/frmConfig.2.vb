@@ -235,10 +235,10 @@ Partial Public Class frmConfig
         dgvTCPSettings.Item(1, intRow).Value = strPort
     End Sub
 
-    '----- 追加：新しい行として frmConfigTCP を開く -----
+    '----- 追加：新しい行として frmConfigTCP を開く（TopMost のモードレス画面で、OK/Cancel で自分を Dispose する） -----
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         blnTCPEdit = False
-        frmConfigTCP.ShowDialog()
+        frmConfigTCP.Show()
     End Sub
 
     '----- 編集：選択行を frmConfigTCP に渡して開く -----
@@ -247,7 +247,7 @@ Partial Public Class frmConfig
         With dgvTCPSettings.CurrentRow
             frmConfigTCP.TCPIPSetting_Edit(.Index, .Cells(0).Value, .Cells(1).Value)
         End With
-        frmConfigTCP.ShowDialog()
+        frmConfigTCP.Show()
     End Sub
 
     '----- 削除：選択行を消す（起動時は先頭の接続先を使うので、最後の1行は残す） -----

@@ -517,4 +517,17 @@ Partial Public Class frmControl
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 保護・制限の入力欄：Enter で確定しないまま（黄色のまま）フォーカスを離れたら、保持している値の表示へ戻す
+    ''' </summary>
+    Private Sub SettingBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOvp.LostFocus, txtPocp.LostFocus, txtNocp.LostFocus, txtPopp.LostFocus, txtNopp.LostFocus, txtUvl.LostFocus, txtLvl.LostFocus, txtPcl.LostFocus, txtNcl.LostFocus, txtPpl.LostFocus, txtNpl.LostFocus
+        Dim txtBox As TextBox = CType(sender, TextBox)
+        If txtBox.BackColor <> System.Drawing.Color.Yellow Then Exit Sub
+        Dim i As Integer = Array.IndexOf(New TextBox() {txtOvp, txtPocp, txtNocp, txtPopp, txtNopp, txtUvl, txtLvl, txtPcl, txtNcl, txtPpl, txtNpl}, txtBox)
+        Dim dblValue As Double = New Double() {pspCtrl.dblOvp, pspCtrl.dblPocp, pspCtrl.dblNocp, pspCtrl.dblPopp, pspCtrl.dblNopp, pspCtrl.dblUvl, pspCtrl.dblLvl, pspCtrl.dblPcl, pspCtrl.dblNcl, pspCtrl.dblPpl, pspCtrl.dblNpl}(i)
+        Dim intDigit As Integer = New Integer() {pspCtrl.intOvp_Digit, pspCtrl.intPocp_Digit, pspCtrl.intNocp_Digit, pspCtrl.intPopp_Digit, pspCtrl.intNopp_Digit, pspCtrl.intUvl_Digit, pspCtrl.intLvl_Digit, pspCtrl.intPcl_Digit, pspCtrl.intNcl_Digit, pspCtrl.intPpl_Digit, pspCtrl.intNpl_Digit}(i)
+        txtBox.Text = dblValue.ToString("F" & intDigit.ToString)
+        txtBox.BackColor = System.Drawing.SystemColors.Window
+    End Sub
+
 End Class

@@ -36,7 +36,7 @@ Public Class ControlTests
     End Sub
 
     <Fact>
-    Public Sub ProtectionsAndLimits_AreHeldByTheDeviceAfterEnter()
+    Public Sub ProtectionsAndLimits_AreHeldByTheDeviceAfterEnterAndAnUnconfirmedBoxGoesBack()
         Using app As New AppHarness()
             app.Login()
             app.Ui(Sub()
@@ -56,6 +56,15 @@ Public Class ControlTests
             ' 下限を超える値は装置の下限に丸める
             Assert.True(app.WaitFor(Function() app.Device("POW:LIM:SINK") = app.Device.Settings("POW:LIM:SINK").Min))
             Assert.Equal(5.0, app.Ui(Function() AppHarness.Forms.frmControl.pspCtrl.dblPpl))
+            ' Enter なしで離れた欄（黄色）は保持している値の表示に戻り、送られない
+            app.Ui(Sub()
+                       Ctl.txtPcl.Focus()
+                       Ctl.txtPcl.Text = "12"
+                       Ctl.txtOvp.Focus()
+                   End Sub)
+            Assert.Equal({"40.000", "Window"}, app.Ui(Function() {Ctl.txtPcl.Text, Ctl.txtPcl.BackColor.Name}))
+            Thread.Sleep(1000)
+            Assert.Equal(40.0, app.Device("CURR:LIM:SOUR"))
         End Using
     End Sub
 

@@ -96,6 +96,11 @@ Public Class ImportTests
                    imp.btnOK.PerformClick()
                End Sub)
         Assert.True(app.WaitFor(Function() Application.OpenForms.OfType(Of frmImport).Count = 0))
+        ' 閉じたダイアログ（持ち主はメイン画面）はここで破棄する。Mono では残すと終了時のファイナライザが落ち、ドメインのアンロードが時間切れになる
+        app.Ui(Sub()
+                   imp.Dispose()
+                   dlg.Dispose()
+               End Sub)
     End Sub
 
     <Fact>
