@@ -192,21 +192,7 @@ Partial Public Class frmMain
 
         cpConfig.intSampSec = My.Settings.SampSec   ' Sampling time(period) for logging 
 
-        SWLimit.blnSoftVoltLim = My.Settings("chkSoftVoltLim")
-        SWLimit.dblSoftVoltMAX = My.Settings("SoftVoltMAX")
-        SWLimit.dblSoftVoltmin = My.Settings("SoftVoltmin")
-
-        SWLimit.blnSoftCurrLim = My.Settings("chkSoftCurrLim")
-        SWLimit.dblSoftCurrMAX = My.Settings("SoftCurrMAX")
-        SWLimit.dblSoftCurrmin = My.Settings("SoftCurrmin")
-
-        SWLimit.blnSoftPowLim = My.Settings("chkSoftPowLim")
-        SWLimit.dblSoftPowMAX = My.Settings("SoftPowMAX")
-        SWLimit.dblSoftPowmin = My.Settings("SoftPowmin")
-
-        SWLimit.blnSoftResLim = My.Settings("chkSoftResLim")
-        SWLimit.dblSoftResMAX = My.Settings("SoftResMAX")
-        SWLimit.dblSoftResmin = My.Settings("SoftResmin")
+        SWLimit_Load()
 
         ' TCP/IP設定
         Dim strPort As String
@@ -305,6 +291,27 @@ Partial Public Class frmMain
 
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' ソフトウェアリミッタの設定値を My.Settings から読み込む（起動時と、設定画面の OK）
+    ''' </summary>
+    Public Sub SWLimit_Load()
+        SWLimit.blnSoftVoltLim = My.Settings("chkSoftVoltLim")
+        SWLimit.dblSoftVoltMAX = My.Settings("SoftVoltMAX")
+        SWLimit.dblSoftVoltmin = My.Settings("SoftVoltmin")
+
+        SWLimit.blnSoftCurrLim = My.Settings("chkSoftCurrLim")
+        SWLimit.dblSoftCurrMAX = My.Settings("SoftCurrMAX")
+        SWLimit.dblSoftCurrmin = My.Settings("SoftCurrmin")
+
+        SWLimit.blnSoftPowLim = My.Settings("chkSoftPowLim")
+        SWLimit.dblSoftPowMAX = My.Settings("SoftPowMAX")
+        SWLimit.dblSoftPowmin = My.Settings("SoftPowmin")
+
+        SWLimit.blnSoftResLim = My.Settings("chkSoftResLim")
+        SWLimit.dblSoftResMAX = My.Settings("SoftResMAX")
+        SWLimit.dblSoftResmin = My.Settings("SoftResmin")
     End Sub
 
     ''' <summary>

@@ -305,20 +305,7 @@ Partial Public Class frmConfig
         My.Settings.Save()
 
         '動作中のプログラムへ反映
-        With frmMain.SWLimit
-            .blnSoftVoltLim = My.Settings.chkSoftVoltLim
-            .dblSoftVoltMAX = My.Settings.SoftVoltMAX
-            .dblSoftVoltmin = My.Settings.SoftVoltmin
-            .blnSoftCurrLim = My.Settings.chkSoftCurrLim
-            .dblSoftCurrMAX = My.Settings.SoftCurrMAX
-            .dblSoftCurrmin = My.Settings.SoftCurrmin
-            .blnSoftPowLim = My.Settings.chkSoftPowLim
-            .dblSoftPowMAX = My.Settings.SoftPowMAX
-            .dblSoftPowmin = My.Settings.SoftPowmin
-            .blnSoftResLim = My.Settings.chkSoftResLim
-            .dblSoftResMAX = My.Settings.SoftResMAX
-            .dblSoftResmin = My.Settings.SoftResmin
-        End With
+        frmMain.SWLimit_Load()
         frmMain.blnMsgLng = My.Settings.MsgLng
         frmMain.ToolStripStatusLabel1_change()
         frmControl.SWLimit_Property_check()
