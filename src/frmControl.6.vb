@@ -171,7 +171,7 @@ Partial Public Class frmControl
                 Dim clpBrdData As IDataObject = Clipboard.GetDataObject()
                 ' Does it contain text?
                 Dim clpBrdText As String
-                clpBrdText = CStr(clpBrdData.GetData(DataFormats.UnicodeText))
+                clpBrdText = Replace(Replace(CStr(clpBrdData.GetData(DataFormats.UnicodeText)), vbCrLf, vbLf), vbLf, vbCrLf)
 
                 Dim lines() As String = Split(clpBrdText, vbCrLf)
                 Dim SplitString() As String = Split(clpBrdText, vbTab)
@@ -223,7 +223,7 @@ Partial Public Class frmControl
             Dim clpBrdData As IDataObject = Clipboard.GetDataObject()
             ' Does it contain text?
             Dim clpBrdText As String
-            clpBrdText = CStr(clpBrdData.GetData(DataFormats.UnicodeText))
+            clpBrdText = Replace(Replace(CStr(clpBrdData.GetData(DataFormats.UnicodeText)), vbCrLf, vbLf), vbLf, vbCrLf)
 
             Dim record() As String
             Dim field() As String
@@ -337,7 +337,7 @@ Partial Public Class frmControl
                     Dim clpBrdData As IDataObject = Clipboard.GetDataObject()
                     ' Does it contain text?
                     Dim clpBrdText As String
-                    clpBrdText = CStr(clpBrdData.GetData(DataFormats.UnicodeText))
+                    clpBrdText = Replace(Replace(CStr(clpBrdData.GetData(DataFormats.UnicodeText)), vbCrLf, vbLf), vbLf, vbCrLf)
 
                     Dim lines() As String = Split(clpBrdText, vbCrLf)
                     Dim SplitString() As String = Split(clpBrdText, vbTab)
@@ -401,7 +401,7 @@ Partial Public Class frmControl
             Dim clpBrdData As IDataObject = Clipboard.GetDataObject()
             ' Does it contain text?
             Dim clpBrdText As String
-            clpBrdText = CStr(clpBrdData.GetData(DataFormats.UnicodeText))
+            clpBrdText = Replace(Replace(CStr(clpBrdData.GetData(DataFormats.UnicodeText)), vbCrLf, vbLf), vbLf, vbCrLf)
 
             Dim record() As String
             Dim field() As String
@@ -459,7 +459,7 @@ Partial Public Class frmControl
                     ' Does it contain text?
                     Dim clpBrdText As String
 
-                    clpBrdText = CStr(clpBrdData.GetData(DataFormats.UnicodeText))
+                    clpBrdText = Replace(Replace(CStr(clpBrdData.GetData(DataFormats.UnicodeText)), vbCrLf, vbLf), vbLf, vbCrLf)
 
                     Dim lines As String() = Split(clpBrdText, vbCrLf)
 
@@ -513,7 +513,7 @@ Partial Public Class frmControl
                     ' Does it contain text?
                     Dim clpBrdText As String
 
-                    clpBrdText = CStr(clpBrdData.GetData(DataFormats.UnicodeText))
+                    clpBrdText = Replace(Replace(CStr(clpBrdData.GetData(DataFormats.UnicodeText)), vbCrLf, vbLf), vbLf, vbCrLf)
 
                     Dim lines As String() = Split(clpBrdText, vbCrLf)
 

@@ -112,6 +112,8 @@ Partial Public Class frmControl
                         DataGridView1.Columns(0).HeaderText = "Preset [V]"
                         If rbtnInternal.Checked Then txtSelProgMode.Text = "CV MODE"
                 End Select
+
+                frmMain.intPreEddMode = cmbEddProgMode.SelectedIndex
             Else
                 ' Setting SelectedIndex here re-enters this handler. That nested call sets
                 ' blnImportBeforeChk to True and then exits at the intPreEddMode check, so the

@@ -83,7 +83,7 @@ Partial Public Class frmMain
                 Case SendStateNum.REQ_MODE
                     ' Update_Settings の最後の応答：機種確認（初期化時のみ）と、コントロール画面への反映
                     pspPS(intDevAddr).intOutMode = CInt(dbl)
-                    If intAppStat = AppStateNum.APP_INIT Then GetTypeParam(pspPS(intDevAddr))
+                    If intAppStat = AppStateNum.APP_INIT Then GetTypeParam(pspPS(intDevAddr)) Else ToolStripStatusLabel1_change()
                     If intAppStat <> AppStateNum.APP_OFFLINE Then
                         frmControl.cmbOpeMode.SelectedIndex = pspPS(intDevAddr).intOutMode
                         frmControl.frmControlInitialize(pspPS(intDevAddr))

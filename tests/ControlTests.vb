@@ -77,6 +77,7 @@ Public Class ControlTests
             Assert.True(app.WaitFor(Function() app.Device("VOLT:RANG") = 0))
             Assert.True(app.WaitFor(Function() Ctl.pspCtrl.dblVolt_MAX = app.Device.Settings("VOLT").Max AndAlso Ctl.pspCtrl.dblVolt_MAX < high))
             Assert.False(app.Ui(Function() Ctl.pspCtrl.blnVRange))
+            Assert.True(app.WaitFor(Function() app.Main.ToolStripStatusLabel1.Text.Contains("V to " & app.Device.Settings("VOLT").Max.ToString("F3") & "V")))
         End Using
     End Sub
 

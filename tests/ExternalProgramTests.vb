@@ -63,15 +63,15 @@ Public Class ExternalProgramTests
             ' 繰返し回数は 65535 に丸め、外部ステップ選択中はプログラム運転側へも写る
             app.Ui(Sub() AppHarness.TypeEnter(Ctl, "txtEddProgCycle2", "70000"))
             Assert.Equal({"65535", "65535"}, app.Ui(Function() {Ctl.txtEddProgCycle2.Text, Ctl.txtSelProgCycle.Text}))
-            ' 2 行目を切り取って 5 行目へ貼り付ける
+            ' 2、3 行目を切り取って 5 行目へ貼り付ける
             app.Ui(Sub()
                        Grid.CurrentCell = Grid(0, 1)
-                       For c = 0 To 2 : Grid(c, 1).Selected = True : Next
+                       For r = 1 To 2 : For c = 0 To 2 : Grid(c, r).Selected = True : Next : Next
                        Key(Keys.Control Or Keys.X)
                        Grid.CurrentCell = Grid(0, 4)
                        Key(Keys.Control Or Keys.V)
                    End Sub)
-            Assert.Equal({"10.0000|1.3|STEP", "||", "|0.1|OUT OFF", "||", "20.0000|2.0|SWEEP"}, app.Ui(Function() Rows(5)))
+            Assert.Equal({"10.0000|1.3|STEP", "||", "||", "||", "20.0000|2.0|SWEEP", "|0.1|OUT OFF"}, app.Ui(Function() Rows(6)))
             app.Ui(Sub() AppHarness.TypeEnter(Ctl, "txtScrollRow", "5000"))
             Assert.Equal(4999, app.Ui(Function() Grid.CurrentCellAddress.Y))
             Assert.Equal(4999, app.Ui(Function() Grid.FirstDisplayedScrollingRowIndex))

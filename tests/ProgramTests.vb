@@ -93,6 +93,16 @@ Public Class ProgramTests
                    End Sub)
             Assert.Equal({"12.5000,1.00,STEP", "1000.0000,2.35,SWEEP", "3.0000,0.01,OUT OFF"}, app.Ui(Function() {Row(0), Row(1), Row(2)}))
             Assert.Equal("65535", app.Ui(Function() Ctl.txtEddProgCycle.Text))
+            ' 2 行を切り取って 5 行目へ貼り付けると、2 行とも元のまま戻る
+            app.Ui(Sub()
+                       Dim g = Ctl.DataGridView1
+                       g.CurrentCell = g(0, 0)
+                       For r = 0 To 1 : For c = 0 To 2 : g(c, r).Selected = True : Next : Next
+                       AppHarness.Raise(g, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.X))
+                       g.CurrentCell = g(0, 4)
+                       AppHarness.Raise(g, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.V))
+                   End Sub)
+            Assert.Equal({",,", ",,", "3.0000,0.01,OUT OFF", ",,", "12.5000,1.00,STEP", "1000.0000,2.35,SWEEP"}, app.Ui(Function() Enumerable.Range(0, 6).Select(AddressOf Row).ToArray()))
             ' ファイルから読んだ定格超えの値は赤く示され、登録されない
             app.Answer = "No"
             app.Ui(Sub() FileMenu(app.Main.tsmiOpenInt, path))
@@ -102,6 +112,16 @@ Public Class ProgramTests
             app.Ui(Click("btnPrgRegist"))
             Assert.True(app.MessageSeen("over the Rated Value") OrElse app.MessageSeen("装置定格を超えた"))
             Assert.DoesNotContain(app.Device.Received(), Function(c) c.StartsWith("OUTP:PROG:REG "))
+            ' CV → CP を Yes で受けて行を入れると、CV へ戻すときも確認され、見出しが従う
+            app.Ui(Sub() Ctl.cmbEddProgMode.SelectedIndex = 0)
+            app.Ui(Sub() Ctl.cmbEddProgMode.SelectedIndex = 2)
+            app.Ui(Sub() TypeRows("1", "1", "STEP"))
+            SyncLock app.Messages
+                app.Messages.Clear()
+            End SyncLock
+            app.Ui(Sub() Ctl.cmbEddProgMode.SelectedIndex = 0)
+            Assert.True(app.MessageSeen("changing the Output Mode") OrElse app.MessageSeen("動作モードを変更"))
+            Assert.Equal({"Preset [V]", ",,"}, app.Ui(Function() {Ctl.DataGridView1.Columns(0).HeaderText, Row(0)}))
         End Using
     End Sub
 

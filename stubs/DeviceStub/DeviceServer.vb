@@ -55,7 +55,7 @@ Public Class DeviceServer
     Public Property AlarmBits As UInteger
     ''' <summary>True after SYST:LOC until the next other command.</summary>
     Public Property Local As Boolean
-    ''' <summary>True once OUTP:PROG:LOOP was set: its value then overrides the program's cycle.</summary>
+    ''' <summary>True once OUTP:PROG:LOOP was set, until the next OUTP:PROG:SEL: its value then overrides the program's cycle.</summary>
     Public Property ProgLoopSet As Boolean
 
     ''' <summary>The listening port (the real one after Start when 0 was given).</summary>
@@ -487,6 +487,11 @@ Public Class DeviceServer
                 Next
             Case "OUTP:PROG:LOOP"
                 ProgLoopSet = True
+            Case "OUTP:PROG:SEL"
+                ' A newly selected program runs its own stored count until LOOP sets another.
+                Dim slot As Integer = CInt(s.Value) - 1
+                If slot >= 0 AndAlso slot < _Programs.Length AndAlso _Programs(slot) IsNot Nothing Then Settings("OUTP:PROG:LOOP").Value = _Programs(slot).Cycle
+                ProgLoopSet = False
             Case "CONT:PERM:COND"
                 If Standby() Then
                     StopRun()
