@@ -146,13 +146,14 @@ Partial Public Class frmConfig
                     txtSoftVoltMAX.BackColor = System.Drawing.Color.White
                 End If
                 ' Reached only when no conversion failed. After a failure the catch block runs and
-                ' leaves the flag as it is.
+                ' clears the flag itself.
                 blnPressEnter = False
             End If
         Catch ex As Exception
             ' Any text CDec cannot convert, such as letters or a lone minus sign, comes here. The
             ' box then shows the saved setting in four-decimal form. If the setting itself cannot
             ' be converted, the exception leaves this handler.
+            blnPressEnter = False
             txtSoftVoltMAX.Text = CDec(My.Settings("SoftVoltMAX")).ToString("F4")
             txtSoftVoltMAX.BackColor = System.Drawing.Color.White
         End Try
@@ -213,6 +214,7 @@ Partial Public Class frmConfig
             End If
         Catch ex As Exception
             ' Non-numeric minimum text falls back to the saved SoftVoltmin value.
+            blnPressEnter = False
             txtSoftVoltmin.Text = CDec(My.Settings("SoftVoltmin")).ToString("F4")
             txtSoftVoltmin.BackColor = System.Drawing.Color.White
         End Try
@@ -263,6 +265,7 @@ Partial Public Class frmConfig
                 blnPressEnter = False
             End If
         Catch ex As Exception
+            blnPressEnter = False
             txtSoftCurrMAX.Text = CDec(My.Settings("SoftCurrMAX")).ToString("F4")
             txtSoftCurrMAX.BackColor = System.Drawing.Color.White
         End Try
@@ -361,6 +364,7 @@ Partial Public Class frmConfig
                 blnPressEnter = False
             End If
         Catch ex As Exception
+            blnPressEnter = False
             txtSoftPowMAX.Text = CDec(My.Settings("SoftPowMAX")).ToString("F4")
             txtSoftPowMAX.BackColor = System.Drawing.Color.White
         End Try
@@ -457,6 +461,7 @@ Partial Public Class frmConfig
                 blnPressEnter = False
             End If
         Catch ex As Exception
+            blnPressEnter = False
             txtSoftResMAX.Text = CDec(My.Settings("SoftResMAX")).ToString("F4")
             txtSoftResMAX.BackColor = System.Drawing.Color.White
         End Try
