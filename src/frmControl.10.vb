@@ -35,7 +35,7 @@ Partial Public Class frmControl
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray1(4)) - 4) / 8).ToString
                             ' A field of 0 gives (0 - 4) / 8 = -0.5. That text is replaced by 0 so
                             ' an empty slot shows step 0 in the main window.
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray1(2)
                             ' A field 4 of exactly "0" marks an empty program slot, and mode and
                             ' name are overwritten with dashes. This check has to stay after the
@@ -52,7 +52,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray2(2)
                             txtSelProgName.Text = frmMain.strProgArray2(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray2(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray2(2)
                             If frmMain.strProgArray2(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -63,7 +63,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray3(2)
                             txtSelProgName.Text = frmMain.strProgArray3(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray3(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray3(2)
                             If frmMain.strProgArray3(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -74,7 +74,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray4(2)
                             txtSelProgName.Text = frmMain.strProgArray4(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray4(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray4(2)
                             If frmMain.strProgArray4(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -85,7 +85,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray5(2)
                             txtSelProgName.Text = frmMain.strProgArray5(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray5(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray5(2)
                             If frmMain.strProgArray5(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -96,7 +96,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray6(2)
                             txtSelProgName.Text = frmMain.strProgArray6(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray6(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray6(2)
                             If frmMain.strProgArray6(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -107,7 +107,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray7(2)
                             txtSelProgName.Text = frmMain.strProgArray7(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray7(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray7(2)
                             If frmMain.strProgArray7(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -118,7 +118,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray8(2)
                             txtSelProgName.Text = frmMain.strProgArray8(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray8(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray8(2)
                             If frmMain.strProgArray8(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -129,7 +129,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray9(2)
                             txtSelProgName.Text = frmMain.strProgArray9(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray9(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray9(2)
                             If frmMain.strProgArray9(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -140,7 +140,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray10(2)
                             txtSelProgName.Text = frmMain.strProgArray10(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray10(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray10(2)
                             If frmMain.strProgArray10(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -151,7 +151,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray11(2)
                             txtSelProgName.Text = frmMain.strProgArray11(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray11(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray11(2)
                             If frmMain.strProgArray11(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -162,7 +162,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray12(2)
                             txtSelProgName.Text = frmMain.strProgArray12(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray12(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray12(2)
                             If frmMain.strProgArray12(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -173,7 +173,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray13(2)
                             txtSelProgName.Text = frmMain.strProgArray13(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray13(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray13(2)
                             If frmMain.strProgArray13(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -184,7 +184,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray14(2)
                             txtSelProgName.Text = frmMain.strProgArray14(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray14(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray14(2)
                             If frmMain.strProgArray14(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -195,7 +195,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray15(2)
                             txtSelProgName.Text = frmMain.strProgArray15(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray15(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray15(2)
                             If frmMain.strProgArray15(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -206,7 +206,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray16(2)
                             txtSelProgName.Text = frmMain.strProgArray16(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray16(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray16(2)
                             If frmMain.strProgArray16(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -217,7 +217,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray17(2)
                             txtSelProgName.Text = frmMain.strProgArray17(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray17(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray17(2)
                             If frmMain.strProgArray17(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -228,7 +228,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray18(2)
                             txtSelProgName.Text = frmMain.strProgArray18(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray18(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray18(2)
                             If frmMain.strProgArray18(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -239,7 +239,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray19(2)
                             txtSelProgName.Text = frmMain.strProgArray19(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray19(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray19(2)
                             If frmMain.strProgArray19(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -250,7 +250,7 @@ Partial Public Class frmControl
                             txtSelProgCycle.Text = frmMain.strProgArray20(2)
                             txtSelProgName.Text = frmMain.strProgArray20(3)
                             frmMain.txtMonProgIndex = ((CDec(frmMain.strProgArray20(4)) - 4) / 8).ToString
-                            If frmMain.txtMonProgIndex = "-0.5" Then frmMain.txtMonProgIndex = "0"
+                            If frmMain.txtMonProgIndex = (-0.5D).ToString Then frmMain.txtMonProgIndex = "0"
                             frmMain.txtMonProgCycle = frmMain.strProgArray20(2)
                             If frmMain.strProgArray20(4) = "0" Then
                                 txtSelProgMode.Text = "----"
@@ -268,11 +268,14 @@ Partial Public Class frmControl
                     ' reads 0.
                     If frmMain.txtMonProgCycle = "0" Then frmMain.txtMonProgCycle = "Loop"
                 Catch ex As Exception
-                    ' This is the fallback for bad data. The mode box is cleared and the cycle
-                    ' shows 0, but the name box and any frmMain values set before the failure keep
-                    ' what they had. Only the local intLoop is reset, and pspCtrl.intLoop keeps
-                    ' its last value.
+                    ' This is the fallback for bad data. The mode and name boxes are cleared and
+                    ' the cycle shows 0. frmMain shows step 0 with a count of 0, and both the
+                    ' local intLoop and pspCtrl.intLoop are reset.
                     txtSelProgMode.Text = ""
+                    txtSelProgName.Text = ""
+                    frmMain.txtMonProgIndex = "0"
+                    frmMain.txtMonProgCycle = "Loop"
+                    pspCtrl.intLoop = 0
                     intLoop = 0
                     txtSelProgCycle.Text = "0"
                     txtSelProgCycle.BackColor = System.Drawing.SystemColors.Window
