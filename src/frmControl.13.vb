@@ -19,14 +19,14 @@ Partial Public Class frmControl
 
                 ' Typed numbers start at one but grid rows start at zero. A number past the last
                 ' row makes Item throw, which also lands in the catch.
-                DataGridView2.CurrentCell = DataGridView2.Item(DataGridView2.CurrentCellAddress.X, CInt(txtScrollRow.Text) - 1)
+                DataGridView2.CurrentCell = DataGridView2.Item(Math.Max(DataGridView2.CurrentCellAddress.X, 0), CInt(txtScrollRow.Text) - 1)
 
                 DataGridView2.FirstDisplayedScrollingRowIndex = CInt(txtScrollRow.Text) - 1
             End If
 
         Catch ex As Exception
             txtScrollRow.Text = "1"
-            DataGridView2.CurrentCell = DataGridView2.Item(DataGridView2.CurrentCellAddress.X, CInt(txtScrollRow.Text) - 1)
+            DataGridView2.CurrentCell = DataGridView2.Item(Math.Max(DataGridView2.CurrentCellAddress.X, 0), CInt(txtScrollRow.Text) - 1)
             DataGridView2.FirstDisplayedScrollingRowIndex = CInt(txtScrollRow.Text) - 1
 
             Exit Sub
