@@ -490,8 +490,8 @@ Partial Public Class frmControl
     Public Sub SWLimit_Property_check()
         If Me.cmbOpeMode.SelectedIndex = 1 Then
             If frmMain.SWLimit.blnSoftCurrLim = True Then
-                ' Empty text is skipped and keeps its previous color.
-                If Me.txtPreset.Text <> "" Then
+                ' Empty or non-numeric text is skipped and keeps its previous color.
+                If IsNumeric(Me.txtPreset.Text) Then
                     If frmMain.SWLimit.dblSoftCurrMAX < Me.txtPreset.Text Then
                         Me.txtPreset.BackColor = Color.Orange
                     ElseIf Me.txtPreset.Text < frmMain.SWLimit.dblSoftCurrmin Then
@@ -506,7 +506,7 @@ Partial Public Class frmControl
             End If
         ElseIf Me.cmbOpeMode.SelectedIndex = 2 Then
             If frmMain.SWLimit.blnSoftPowLim = True Then
-                If Me.txtPreset.Text <> "" Then
+                If IsNumeric(Me.txtPreset.Text) Then
                     ' In W view the stored power limits are scaled by 1000 before comparing. For
                     ' example, a maximum of 2.5 flags entries above 2500.
                     If frmMain.blnW_View Then
@@ -532,7 +532,7 @@ Partial Public Class frmControl
             End If
         ElseIf Me.cmbOpeMode.SelectedIndex = 3 Then
             If frmMain.SWLimit.blnSoftResLim = True Then
-                If Me.txtPreset.Text <> "" Then
+                If IsNumeric(Me.txtPreset.Text) Then
 
                     If frmMain.SWLimit.dblSoftResMAX < Me.txtPreset.Text Then
                         Me.txtPreset.BackColor = Color.Orange
@@ -548,7 +548,7 @@ Partial Public Class frmControl
             End If
         Else
             If frmMain.SWLimit.blnSoftVoltLim = True Then
-                If Me.txtPreset.Text <> "" Then
+                If IsNumeric(Me.txtPreset.Text) Then
 
                     If frmMain.SWLimit.dblSoftVoltMAX < Me.txtPreset.Text Then
                         Me.txtPreset.BackColor = Color.Orange
