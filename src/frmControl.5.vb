@@ -117,6 +117,7 @@ Partial Public Class frmControl
                 blnResume.SetButtonText(strResume1, strResume2, strResume3)
 
                 drResume = blnResume.ShowDialog()
+                blnResume.Dispose()
                 ' Yes sends RUN 1 and No sends RUN 2. Any other result sends nothing.
                 If drResume = DialogResult.Yes Then
                     frmMain.EnqueSend("OUTP:RUN 1", frmMain.SendStateNum.PROG_RUN)
