@@ -394,7 +394,8 @@ Partial Public Class frmControl
                     Check_Prog2()
                 End If
             Catch ex As Exception
-
+                frmMain.EndControlUpdate(DataGridView2)
+                MessageBox.Show(ex.Message, Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf ((e.Modifiers And Keys.Control) = Keys.Control And e.KeyCode = Keys.V) Then
             ' Get data from the clipboard
