@@ -1,4 +1,5 @@
 Imports System.ComponentModel
+Imports System.Globalization
 Partial Public Class frmControl
     Inherits System.Windows.Forms.Form
 
@@ -578,14 +579,14 @@ Partial Public Class frmControl
 
     ''' <summary>
     ''' The reply is parsed for the mode currently selected in cmbOpeMode: 0 or default voltage, 1
-    ''' current, 2 power, 3 resistance. Double.Parse follows the current culture and throws
+    ''' current, 2 power, 3 resistance. Double.Parse uses the invariant culture and throws
     ''' FormatException on text that is not a number; nothing here catches it.
     ''' </summary>
     Public Sub Analyze_Preset_Data(ByVal data As String)
 
         Select Case cmbOpeMode.SelectedIndex
             Case 1
-                pspCtrl.dblCurr = Double.Parse(data)
+                pspCtrl.dblCurr = Double.Parse(data, CultureInfo.InvariantCulture)
                 dblCurr = pspCtrl.dblCurr
                 ' The F format uses the range's digit count; for example, 12.3456 with 2 digits is
                 ' shown as 12.35.
@@ -597,9 +598,9 @@ Partial Public Class frmControl
                 ' When blnW_View is set or the model is 100 kW, the reply is stored as received.
                 ' Otherwise it is divided by 1000; for example "2500" becomes 2.5.
                 If frmMain.blnW_View OrElse frmMain.intEquipmentModel = frmMain.EquipmentModel.EQUIPMENTMODEL_100kW Then
-                    pspCtrl.dblPow = Double.Parse(data)
+                    pspCtrl.dblPow = Double.Parse(data, CultureInfo.InvariantCulture)
                 Else
-                    pspCtrl.dblPow = Double.Parse(data) / 1000.0#
+                    pspCtrl.dblPow = Double.Parse(data, CultureInfo.InvariantCulture) / 1000.0#
                 End If
                 dblPow = pspCtrl.dblPow
                 txtPreset.Text = pspCtrl.dblPow.ToString("F" & pspCtrl.intPow_Digit.ToString)
@@ -607,14 +608,14 @@ Partial Public Class frmControl
 
 
             Case 3
-                pspCtrl.dblRes = Double.Parse(data)
+                pspCtrl.dblRes = Double.Parse(data, CultureInfo.InvariantCulture)
                 dblRes = pspCtrl.dblRes
                 txtPreset.Text = pspCtrl.dblRes.ToString("F" & pspCtrl.intRes_Digit.ToString)
                 txtPreset.BackColor = SystemColors.Window
 
 
             Case Else
-                pspCtrl.dblVolt = Double.Parse(data)
+                pspCtrl.dblVolt = Double.Parse(data, CultureInfo.InvariantCulture)
                 dblVolt = pspCtrl.dblVolt
                 txtPreset.Text = pspCtrl.dblVolt.ToString("F" & pspCtrl.intVolt_Digit.ToString)
                 txtPreset.BackColor = SystemColors.Window
