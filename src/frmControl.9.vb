@@ -64,7 +64,7 @@ Partial Public Class frmControl
                 If dlgResult = DialogResult.Yes Then
                     ' Preset values go out as fixed-point integers: value × 65536, converted with
                     ' CInt, which rounds with ties to even. 1.5 becomes 98304. A product outside
-                    ' Int32 range throws, the empty Catch swallows it, and nothing is queued.
+                    ' Int32 range throws, the Catch shows a message, and nothing is queued.
                     decMagnification = 65536
                     bytTmp = New Byte() {}
                     ' Clears the buffer for every grid row plus the 4-byte trailer, so bytes past
@@ -168,6 +168,11 @@ Partial Public Class frmControl
                 MessageBox.Show("There is format error in " & strOrdinal & " line.", Me.GetType().Assembly.GetName().Name, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             End If
         Catch ex As Exception
+            If My.Forms.frmMain.blnMsgLng Then
+                MessageBox.Show("プログラムデータの登録に失敗しました。" & vbCrLf & ex.Message, Me.GetType().Assembly.GetName().Name, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Else
+                MessageBox.Show("Failed to register the Program Data." & vbCrLf & ex.Message, Me.GetType().Assembly.GetName().Name, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            End If
         End Try
     End Sub
 
