@@ -265,7 +265,7 @@ Partial Public Class frmFunction
             frmMain.EnqueSend(Command_Name & "?", StateNum)
         Else
             If arrayRcvFnc(StateNum) <> arraySndFnc(StateNum) Then
-                frmMain.EnqueSend(Command_Name & " " & (CDec(arraySndFnc(StateNum)) / 10000D).ToString("F" & intParamDigit.ToString), StateNum)
+                frmMain.EnqueSend(Command_Name & " " & (CDec(arraySndFnc(StateNum)) / 10000D).ToString("F" & intParamDigit.ToString, System.Globalization.CultureInfo.InvariantCulture), StateNum)
                 ' After a new voltage threshold is written, the MIN and MAX of the matching
                 ' VOLT:LOW or VOLT:HIGH limit are queried again. The queries are queued right
                 ' behind the write.
@@ -364,6 +364,8 @@ Partial Public Class frmFunction
 
         Catch ex As Exception
             MessageBox.Show(ex.Message & " SaveFile:" & "Exception", Me.GetType().Assembly.GetName().Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            fd.Dispose()
         End Try
 
     End Sub
@@ -439,6 +441,8 @@ Partial Public Class frmFunction
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message & " OpenFile:" & "Exception", Me.GetType().Assembly.GetName().Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            fd.Dispose()
         End Try
 
     End Sub
