@@ -51,8 +51,9 @@ Partial Public Class frmFunction
             ' assignment, or a confirmed value would still look unconfirmed.
             TextBox.BackColor = Color.White
         Catch ex As Exception
-            ' Text that CDec cannot parse, or that overflows Decimal, ends up here. The box falls
-            ' back to the received value, and arraySndFnc is left as it was.
+            ' Text that CDec cannot parse, or that overflows Decimal, ends up here. Both the
+            ' pending value and the box fall back to the received value.
+            arraySndFnc(StateNum) = arrayRcvFnc(StateNum)
             TextBox.Text = (CDec(arrayRcvFnc(StateNum)) / 10000).ToString("F" & intParamDigit.ToString)
             TextBox.Font = New Font("Meiryo UI", 9, FontStyle.Regular, GraphicsUnit.Point, 128)                                 ' ゴシック
             TextBox.BackColor = Color.White
