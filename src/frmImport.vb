@@ -208,7 +208,7 @@ Public Class frmImport
 
         new_line = 0
         ' ファイルを開く
-        fs = New System.IO.FileStream(_file_path, IO.FileMode.Open)
+        fs = New System.IO.FileStream(_file_path, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
 
         Try
             While True
@@ -225,8 +225,11 @@ Public Class frmImport
                     Else
                         Exit While
                     End If
-                ElseIf b = 13 Or b = 10 Then
+                ElseIf b = 13 And new_line = 0 Then
+                    new_line = 1
+                ElseIf b = 10 Then
                     new_line = new_line + 1
+                    Exit While
                 ElseIf new_line > 0 Then
                     Exit While
                 End If
@@ -294,10 +297,15 @@ Public Class frmImport
             parse_csv_file()
 
         Catch ex As Exception
-            ' Any error while indexing, including a file without line breaks, closes the dialog
-            ' without a message.
+            ' Any error while indexing, including a file without line breaks, shows its message
+            ' and closes the dialog.
             waitDlg.Close()
             Cursor.Current = oldCurs
+            If frmMain.blnMsgLng = True Then
+                MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Else
+                MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
             Me.Close()
             Return
         End Try
@@ -828,6 +836,8 @@ Public Class frmImport
 
             If frmMain.intImportType = 2 Then        'ソフトからのインポート
                 frmControl.blnCellValueChangeDisable = False
+                frmMain.blnProgUpdate = False
+                frmControl.blnCheckCell = True
                 SendMessage(New HandleRef(frmControl.DataGridView1, frmControl.DataGridView1.Handle), WM_SETREDRAW, New IntPtr(1), IntPtr.Zero)
                 frmControl.DataGridView1.Invalidate()
 
@@ -844,6 +854,8 @@ Public Class frmImport
 
             Else                                     '外部ステップ（ウインドウ）からのインポート
                 frmControl.blnCellValueChangeDisable = False
+                frmMain.blnProgUpdate = False
+                frmControl.blnCheckCell = True
                 SendMessage(New HandleRef(frmControl.DataGridView2, frmControl.DataGridView2.Handle), WM_SETREDRAW, New IntPtr(1), IntPtr.Zero)
                 frmControl.DataGridView2.Invalidate()
 
