@@ -19,11 +19,12 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Reverses ProgCont_Enable_True for DataGridView1, the address combo and the menu items.
-    ''' DataGridView2's ReadOnly state is not changed here.
+    ''' Reverses ProgCont_Enable_True for both step grids, the address combo and the menu items.
+    ''' DataGridView2 is made read-only along with DataGridView1.
     ''' </summary>
     Public Sub ProgCont_Enable_False()
         frmControl.DataGridView1.ReadOnly = True
+        frmControl.DataGridView2.ReadOnly = True
         frmControl.cmbAddr.Enabled = False
         tsmiNew.Enabled = False
         tsmiOpen.Enabled = False
@@ -300,8 +301,10 @@ Partial Public Class frmMain
             ' A new frmImport is created for each import. ShowDialog with Me as owner blocks this
             ' handler until that window closes.
             frmImp.ShowDialog(Me)
+            frmImp.Dispose()
 
         End If
+        ofd.Dispose()
 
     End Sub
 
@@ -332,8 +335,10 @@ Partial Public Class frmMain
             frmImp.FilePath = ofd.FileName
             frmImp.PrgMode = "Normal"
             frmImp.ShowDialog(Me)
+            frmImp.Dispose()
 
         End If
+        ofd.Dispose()
 
     End Sub
 
