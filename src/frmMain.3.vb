@@ -589,8 +589,12 @@ Partial Public Class frmMain
 
     Private Sub ConnectCallback(ByVal ar As IAsyncResult)
 
-        ' Runs on a thread-pool thread. If the connect failed, Connected is False, so nothing is
-        ' received and no message is shown.
+        ' Runs on a thread-pool thread. If the connect failed, EndConnect throws and Connected
+        ' stays False, so nothing is received; DataSend's retries then take the device as gone.
+        Try
+            sockClient.EndConnect(ar)
+        Catch ex As Exception
+        End Try
         If sockClient.Connected Then
             ' Asks for up to PRG_LOOP_MAX (65535) bytes at offset 0. soClientRcv.bytBuff must be
             ' at least that long, or BeginReceive throws ArgumentOutOfRangeException.
