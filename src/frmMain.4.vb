@@ -124,6 +124,16 @@ Partial Public Class frmMain
             End If
         Catch ex As Exception
             ' ソケットクローズなど発生
+            ' While the socket is still connected, reception goes on with the next chunk.
+            If (sockClient IsNot Nothing) AndAlso sockClient.Connected Then
+                Try
+                    blnRcvHead = False
+                    soClientRcv.sb.Length = 0
+                    Const intRowMAX As Integer = 65535
+                    sockClient.BeginReceive(soClientRcv.bytBuff, 0, intRowMAX, System.Net.Sockets.SocketFlags.None, AddressOf ReceiveCallback, sockClient)
+                Catch
+                End Try
+            End If
         End Try
     End Sub
 
@@ -360,7 +370,14 @@ Partial Public Class frmMain
                     End If
 
                 Catch ex As Exception
-                    ' Do nothing
+                    ' The writer is released so the next row can open the file again.
+                    If (swLog IsNot Nothing) Then
+                        Try
+                            swLog.Dispose()
+                        Catch
+                        End Try
+                        swLog = Nothing
+                    End If
                 End Try
             Loop
 
@@ -546,6 +563,7 @@ Partial Public Class frmMain
                     Else
                         MessageBox.Show("Loading of " & Chr(34) & "Program Data File" & Chr(34) & " is failed." & vbCrLf & Chr(34) & "Program Data File" & Chr(34) & " is format error. ", Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
+                    EndControlUpdate(frmControl.DataGridView1)
                     Return (False)
                 End If
             Else
@@ -630,6 +648,7 @@ Partial Public Class frmMain
                                 strMsg = "Loading of " & Chr(34) & "Program Data File" & Chr(34) & " is failed." & vbCrLf & Chr(34) & "Program Data File" & Chr(34) & " is format error. "
                             End If
                             MessageBox.Show(strMsg, Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            EndControlUpdate(frmControl.DataGridView1)
                             Return (False)
                         End If
                     End If
@@ -676,6 +695,8 @@ ExitLoop:
 
         Catch ex As Exception
             MessageBox.Show(ex.Message & " OpenEditFile:Exception", Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            EndControlUpdate(frmControl.DataGridView1)
+            Return (False)
         Finally
             If (swLog IsNot Nothing) Then
                 swLog.Close()
@@ -706,7 +727,14 @@ ExitLoop:
         index += 1
         ' The third line of the file must be an integer, otherwise this throws out of the
         ' function.
-        frmControl.cmbEddProgMode.SelectedIndex = CInt(strDataArr(index))      'カレントステップ終了時の出力状態　%FINISH
+        Try
+            frmControl.cmbEddProgMode.SelectedIndex = CInt(strDataArr(index))      'カレントステップ終了時の出力状態　%FINISH
+        Catch
+            blnProgUpdate = False
+            frmControl.blnCheckCell = True
+            EndControlUpdate(frmControl.DataGridView1)
+            Throw
+        End Try
         index += 1
         frmControl.txtEddProgName.Text = strDataArr(index)           'プログラムのコメント　%NAME
         index += 1
