@@ -52,6 +52,7 @@ Partial Public Class frmMain
                                           """Program Data File"" is format error. ",
                                           Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
+                    EndControlUpdate(frmControl.DataGridView2)
                     Return False
                 End If
             Else
@@ -145,6 +146,8 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show(ex.Message & " OpenEditFile:Exception", Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            EndControlUpdate(frmControl.DataGridView2)
+            Return False
         Finally
             If Not sr Is Nothing Then
                 sr.Close()
@@ -158,9 +161,16 @@ Partial Public Class frmMain
         intArgCol = 0
         frmControl.txtEddProgCycle2.Text = strArg(intArgCol)
         intArgCol += 1
-        ' The mode line must hold an integer index valid for cmbEddProgMode2; anything else throws
-        ' here, outside both Try blocks.
-        frmControl.cmbEddProgMode2.SelectedIndex = CInt(strArg(intArgCol))
+        ' The mode line must hold an integer index valid for cmbEddProgMode2; anything else
+        ' restores the flags and the grid, and throws to the caller, which reports it.
+        Try
+            frmControl.cmbEddProgMode2.SelectedIndex = CInt(strArg(intArgCol))
+        Catch
+            blnProgUpdate = False
+            frmControl.blnCheckCell = True
+            EndControlUpdate(frmControl.DataGridView2)
+            Throw
+        End Try
         intArgCol += 1
         frmControl.txtEddProgName2.Text = strArg(intArgCol)
         intArgCol += 1
@@ -191,7 +201,7 @@ Partial Public Class frmMain
                 intArgCol += 1
             Next intRow
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message & " OpenEditFile:Exception", Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         blnProgUpdate = False
@@ -385,7 +395,7 @@ Partial Public Class frmMain
 
                                 respDevice.Set()
                                 intAppStat = AppStateNum.APP_OFFLINE
-                                ToolStripStatusLabel1.Text = "(Non-connection)"
+                                Me.BeginInvoke(New MethodInvoker(Sub() ToolStripStatusLabel1.Text = "(Non-connection)"))
 
                                 Dim d1 As New frmControlClosePopupMessageDelegate(AddressOf ClosePopupMessage)
                                 Dim d2 As New frmControlcmbAddrDelegate(AddressOf cmbAddr_Access)
@@ -431,13 +441,13 @@ Partial Public Class frmMain
             ' and went offline, so nothing else is queued.
             If Not blnRcvTimeOut Then
 
+                respDevice.Reset()
                 EnqueSend("SYST:CONF:ACKN:MODE 1", SendStateNum.WAIT_ACK)
                 EnqueSend("*OPT?", SendStateNum.REQ_OPT)
                 '応答待ち
 
-                respDevice.Reset()
-                ' The *IDN? stage left respDevice set, so it is reset just above; without that
-                ' this wait would not hold back the option checks below.
+                ' The *IDN? stage left respDevice set, so it is reset before the queries are
+                ' queued; without that this wait would not hold back the option checks below.
                 respDevice.WaitOne()
                 EnqueSend("OUTP:PROT:CLE", SendStateNum.WAIT_ACK)
                 EnqueSend("VOLT:RANG?", SendStateNum.REQ_VOLT_RANG)
