@@ -74,8 +74,8 @@ Partial Public Class frmMain
     ' ローカル制御に戻してから終了処理へ
     Public Sub SetLocal()
         If intAppStat <> AppStateNum.APP_OFFLINE Then
-            EnqueSend("SYST:LOC", SendStateNum.SET_LOCAL)
             respLocal.Reset()
+            EnqueSend("SYST:LOC", SendStateNum.SET_LOCAL)
             ' Waits at most 5 s for the SET_LOCAL reply; after the timeout, closing goes ahead
             ' anyway.
             respLocal.WaitOne(5000)
@@ -218,13 +218,13 @@ Partial Public Class frmMain
         pspPS(intDevAddr).dblVolt = volt
         ' The value is formatted with intVolt_Digit decimals and rounded; for example, 12.3456
         ' with 2 digits gives "VOLT 12.35".
-        EnqueSend("VOLT " & volt.ToString("F" & (CStr(pspPS(intDevAddr).intVolt_Digit))), SendStateNum.WAIT_ACK)
+        EnqueSend("VOLT " & volt.ToString("F" & (CStr(pspPS(intDevAddr).intVolt_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
     End Sub
 
     ' CC(CURR)
     Public Sub SetCc(ByVal curr As Double)
         pspPS(intDevAddr).dblCurr = curr
-        EnqueSend("CURR " & curr.ToString("F" & (CStr(pspPS(intDevAddr).intCurr_Digit))), SendStateNum.WAIT_ACK)
+        EnqueSend("CURR " & curr.ToString("F" & (CStr(pspPS(intDevAddr).intCurr_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
     End Sub
 
     ' CP(POW)
@@ -236,13 +236,13 @@ Partial Public Class frmMain
         '  ただし、V1.6.0のコンボボックス設定切替機能が設定されているときはそれを優先
 
         If blnW_View OrElse intEquipmentModel = EquipmentModel.EQUIPMENTMODEL_100kW Then
-            EnqueSend("POW " & pow.ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("POW " & pow.ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
         Else
             ' Outside the W view, and on models other than 100kW, the entered value is sent
             ' multiplied by 1000; for example, 2.5 with intPow_Digit 2 gives "POW 2500.00". The
             ' stored dblPow keeps the entered value.
-            EnqueSend("POW " & (pow * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("POW " & (pow * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
         End If
     End Sub
@@ -250,27 +250,27 @@ Partial Public Class frmMain
     ' CR(RES)
     Public Sub SetCr(ByVal res As Double)
         pspPS(intDevAddr).dblPow = res
-        EnqueSend("RES " & res.ToString("F" & (CStr(pspPS(intDevAddr).intRes_Digit))), SendStateNum.WAIT_ACK)
+        EnqueSend("RES " & res.ToString("F" & (CStr(pspPS(intDevAddr).intRes_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
     End Sub
 
     ' OVP
     Public Sub SetOvp(ByVal ovp As Double)
         pspPS(intDevAddr).dblOvp = ovp
-        EnqueSend("VOLT:PROT " & ovp.ToString("F" & (CStr(pspPS(intDevAddr).intOvp_Digit))), SendStateNum.WAIT_ACK)
+        EnqueSend("VOLT:PROT " & ovp.ToString("F" & (CStr(pspPS(intDevAddr).intOvp_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
     End Sub
 
     ' +側OCP(SOUR:OCP)
     Public Sub SetPocp(ByVal pocp As Double)
         pspPS(intDevAddr).dblPocp = pocp
-        EnqueSend("CURR:PROT:SOUR " & pocp.ToString("F" & (CStr(pspPS(intDevAddr).intPocp_Digit))), SendStateNum.WAIT_ACK)
+        EnqueSend("CURR:PROT:SOUR " & pocp.ToString("F" & (CStr(pspPS(intDevAddr).intPocp_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
     End Sub
 
     ' -側OCP(SINK:OCP)
     Public Sub SetNocp(ByVal nocp As Double)
         pspPS(intDevAddr).dblNocp = nocp
-        EnqueSend("CURR:PROT:SINK " & nocp.ToString("F" & (CStr(pspPS(intDevAddr).intNocp_Digit))), SendStateNum.WAIT_ACK)
+        EnqueSend("CURR:PROT:SINK " & nocp.ToString("F" & (CStr(pspPS(intDevAddr).intNocp_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
     End Sub
 
     ' +側OPP(SOUR:OPP)
@@ -284,9 +284,9 @@ Partial Public Class frmMain
         '  ただし、V1.6.0のコンボボックス設定切替機能が設定されているときはそれを優先
 
         If blnW_View OrElse intEquipmentModel = EquipmentModel.EQUIPMENTMODEL_100kW Then
-            EnqueSend("POW:PROT:SOUR " & popp.ToString("F" & (CStr(pspPS(intDevAddr).intPopp_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("POW:PROT:SOUR " & popp.ToString("F" & (CStr(pspPS(intDevAddr).intPopp_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
         Else
-            EnqueSend("POW:PROT:SOUR " & (popp * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPopp_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("POW:PROT:SOUR " & (popp * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPopp_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
         End If
 
     End Sub
@@ -300,10 +300,10 @@ Partial Public Class frmMain
         '  ただし、V1.6.0のコンボボックス設定切替機能が設定されているときはそれを優先
 
         If blnW_View OrElse intEquipmentModel = EquipmentModel.EQUIPMENTMODEL_100kW Then
-            EnqueSend("POW:PROT:SINK " & nopp.ToString("F" & (CStr(pspPS(intDevAddr).intNopp_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("POW:PROT:SINK " & nopp.ToString("F" & (CStr(pspPS(intDevAddr).intNopp_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
         Else
-            EnqueSend("POW:PROT:SINK " & (nopp * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intNopp_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("POW:PROT:SINK " & (nopp * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intNopp_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
         End If
 
@@ -314,26 +314,26 @@ Partial Public Class frmMain
         pspPS(intDevAddr).dblUvl = uvl
         ' UVL and LVL use their own reply states instead of WAIT_ACK, so their replies are handled
         ' separately.
-        EnqueSend("VOLT:LIM:HIGH " & uvl.ToString("F" & (CStr(pspPS(intDevAddr).intUvl_Digit))), SendStateNum.SET_UVL)
+        EnqueSend("VOLT:LIM:HIGH " & uvl.ToString("F" & (CStr(pspPS(intDevAddr).intUvl_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.SET_UVL)
     End Sub
 
     ' LVL
     Public Sub SetLvl(ByVal lvl As Double)
         pspPS(intDevAddr).dblLvl = lvl
-        EnqueSend("VOLT:LIM:LOW " & lvl.ToString("F" & (CStr(pspPS(intDevAddr).intLvl_Digit))), SendStateNum.SET_LVL)
+        EnqueSend("VOLT:LIM:LOW " & lvl.ToString("F" & (CStr(pspPS(intDevAddr).intLvl_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.SET_LVL)
     End Sub
 
     ' + side current limit
     Public Sub SetPcl(ByVal pcl As Double)
         pspPS(intDevAddr).dblPcl = pcl
-        EnqueSend("CURR:LIM:SOUR " & pcl.ToString("F" & (CStr(pspPS(intDevAddr).intPcl_Digit))), SendStateNum.WAIT_ACK)
+        EnqueSend("CURR:LIM:SOUR " & pcl.ToString("F" & (CStr(pspPS(intDevAddr).intPcl_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
     End Sub
 
     ' - side current limit
     Public Sub SetNcl(ByVal ncl As Double)
         pspPS(intDevAddr).dblNcl = ncl
-        EnqueSend("CURR:LIM:SINK " & ncl.ToString("F" & (CStr(pspPS(intDevAddr).intNcl_Digit))), SendStateNum.WAIT_ACK)
+        EnqueSend("CURR:LIM:SINK " & ncl.ToString("F" & (CStr(pspPS(intDevAddr).intNcl_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
     End Sub
 
@@ -345,10 +345,10 @@ Partial Public Class frmMain
         '  ただし、V1.6.0のコンボボックス設定切替機能が設定されているときはそれを優先
 
         If blnW_View OrElse intEquipmentModel = EquipmentModel.EQUIPMENTMODEL_100kW Then
-            EnqueSend("POW:LIM:SOUR " & ppl.ToString("F" & (CStr(pspPS(intDevAddr).intPpl_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("POW:LIM:SOUR " & ppl.ToString("F" & (CStr(pspPS(intDevAddr).intPpl_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
         Else
-            EnqueSend("POW:LIM:SOUR " & (ppl * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPpl_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("POW:LIM:SOUR " & (ppl * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPpl_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
         End If
 
@@ -361,10 +361,10 @@ Partial Public Class frmMain
         '基本、V1.6.0以前の処理をそのまま使う
         '  ただし、V1.6.0のコンボボックス設定切替機能が設定されているときはそれを優先
         If blnW_View OrElse intEquipmentModel = EquipmentModel.EQUIPMENTMODEL_100kW Then
-            EnqueSend("POW:LIM:SINK " & npl.ToString("F" & (CStr(pspPS(intDevAddr).intNpl_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("POW:LIM:SINK " & npl.ToString("F" & (CStr(pspPS(intDevAddr).intNpl_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
         Else
-            EnqueSend("POW:LIM:SINK " & (npl * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intNpl_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("POW:LIM:SINK " & (npl * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intNpl_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
         End If
 
@@ -519,12 +519,12 @@ Partial Public Class frmMain
                 If pmPrgManage.intMode = 0 Then
                     ' Voltage Control
                     pspPS(intDevAddr).dblVolt = row.dblPreset
-                    EnqueSend("VOLT " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intVolt_Digit))), SendStateNum.WAIT_ACK)
+                    EnqueSend("VOLT " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intVolt_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
                 ElseIf pmPrgManage.intMode = 1 Then
                     ' Current Control
                     pspPS(intDevAddr).dblCurr = row.dblPreset
 
-                    EnqueSend("CURR " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intCurr_Digit))), SendStateNum.WAIT_ACK)
+                    EnqueSend("CURR " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intCurr_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
                 Else
                     ' Power Control
 
@@ -533,10 +533,10 @@ Partial Public Class frmMain
                     ' Unlike SetCp, programme rows scale by model only; blnW_View has no effect
                     ' here.
                     If intEquipmentModel = EquipmentModel.EQUIPMENTMODEL_100kW Then
-                        EnqueSend("POW " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit))), SendStateNum.WAIT_ACK)
+                        EnqueSend("POW " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
                     Else
-                        EnqueSend("POW " & (row.dblPreset * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit))), SendStateNum.WAIT_ACK)
+                        EnqueSend("POW " & (row.dblPreset * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
                     End If
 
@@ -551,20 +551,20 @@ Partial Public Class frmMain
                 If pmPrgManage.intMode = 0 Then
                     ' Voltage Control
                     pspPS(intDevAddr).dblVolt = row.dblPreset
-                    EnqueSend("VOLT " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intVolt_Digit))), SendStateNum.WAIT_ACK)
+                    EnqueSend("VOLT " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intVolt_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
                 ElseIf pmPrgManage.intMode = 1 Then
                     ' Current Control
                     pspPS(intDevAddr).dblCurr = row.dblPreset
                     ' 2012/11/15 CURR command 追加
-                    EnqueSend("CURR " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intCurr_Digit))), SendStateNum.WAIT_ACK)
+                    EnqueSend("CURR " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intCurr_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
                 Else
                     pspPS(intDevAddr).dblPow = row.dblPreset
 
                     If intEquipmentModel = EquipmentModel.EQUIPMENTMODEL_100kW Then
-                        EnqueSend("POW " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit))), SendStateNum.WAIT_ACK)
+                        EnqueSend("POW " & row.dblPreset.ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
                     Else
-                        EnqueSend("POW " & (row.dblPreset * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit))), SendStateNum.WAIT_ACK)
+                        EnqueSend("POW " & (row.dblPreset * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
                     End If
                 End If
@@ -585,17 +585,17 @@ Partial Public Class frmMain
 
                 If pmPrgManage.intMode = 0 Then
                     ' Voltage Control
-                    EnqueSend("VOLT " & pspPS(intDevAddr).dblVolt.ToString("F" & (CStr(pspPS(intDevAddr).intVolt_Digit))), SendStateNum.WAIT_ACK)
+                    EnqueSend("VOLT " & pspPS(intDevAddr).dblVolt.ToString("F" & (CStr(pspPS(intDevAddr).intVolt_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
                 ElseIf pmPrgManage.intMode = 1 Then
                     ' Current Control
-                    EnqueSend("CURR " & pspPS(intDevAddr).dblCurr.ToString("F" & (CStr(pspPS(intDevAddr).intCurr_Digit))), SendStateNum.WAIT_ACK)
+                    EnqueSend("CURR " & pspPS(intDevAddr).dblCurr.ToString("F" & (CStr(pspPS(intDevAddr).intCurr_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
                 Else
                     ' Power Control
                     If intEquipmentModel = EquipmentModel.EQUIPMENTMODEL_100kW Then
-                        EnqueSend("POW " & pspPS(intDevAddr).dblPow.ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit))), SendStateNum.WAIT_ACK)
+                        EnqueSend("POW " & pspPS(intDevAddr).dblPow.ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
                     Else
-                        EnqueSend("POW " & (pspPS(intDevAddr).dblPow * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit))), SendStateNum.WAIT_ACK)
+                        EnqueSend("POW " & (pspPS(intDevAddr).dblPow * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
                     End If
 
@@ -643,15 +643,15 @@ Partial Public Class frmMain
                 Else
                     '負方向
                     pspPS(intDevAddr).dblVolt = pspPS(intDevAddr).dblVolt + dblDelta
-                    ' A falling voltage is only held at or above zero here; it is not held at the
-                    ' preset.
-                    If pspPS(intDevAddr).dblVolt < 0 Then
-                        pspPS(intDevAddr).dblVolt = 0
+                    ' A falling voltage is held at the preset so a large negative step cannot go
+                    ' past it.
+                    If pspPS(intDevAddr).dblVolt < row.dblPreset Then
+                        pspPS(intDevAddr).dblVolt = row.dblPreset
                     End If
                 End If
             End If
 
-            EnqueSend("VOLT " & pspPS(intDevAddr).dblVolt.ToString("F" & (CStr(pspPS(intDevAddr).intVolt_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("VOLT " & pspPS(intDevAddr).dblVolt.ToString("F" & (CStr(pspPS(intDevAddr).intVolt_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
         ElseIf pmPrgManage.intMode = 1 Then
 
@@ -677,7 +677,7 @@ Partial Public Class frmMain
                 End If
             End If
 
-            EnqueSend("CURR " & pspPS(intDevAddr).dblCurr.ToString("F" & (CStr(pspPS(intDevAddr).intCurr_Digit))), SendStateNum.WAIT_ACK)
+            EnqueSend("CURR " & pspPS(intDevAddr).dblCurr.ToString("F" & (CStr(pspPS(intDevAddr).intCurr_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
         Else
             ' Power Control
 
@@ -702,10 +702,10 @@ Partial Public Class frmMain
 
             ' Here only the model decides the kW/W scaling; blnW_View is not consulted.
             If intEquipmentModel = EquipmentModel.EQUIPMENTMODEL_100kW Then
-                EnqueSend("POW " & pspPS(intDevAddr).dblPow.ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit))), SendStateNum.WAIT_ACK)
+                EnqueSend("POW " & pspPS(intDevAddr).dblPow.ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
             Else
-                EnqueSend("POW " & (pspPS(intDevAddr).dblPow * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit))), SendStateNum.WAIT_ACK)
+                EnqueSend("POW " & (pspPS(intDevAddr).dblPow * 1000).ToString("F" & (CStr(pspPS(intDevAddr).intPow_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
             End If
         End If
@@ -726,6 +726,7 @@ Partial Public Class frmMain
     ' Program Run Once
     Private Sub ProgramRunOnce()
 
+        pmPrgManage.intIndex = 0
         ' A zero elapsed time means a fresh run, so a new log start time is recorded.
         If tspnElapsedTime = TimeSpan.Zero Then
             ' データログのStart Timeを記録
