@@ -1,6 +1,7 @@
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
+    Private blnProgEndPending As Boolean = False
 
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     ' <summary>
@@ -10,6 +11,10 @@ Partial Public Class frmMain
     Private Sub ProgramRun()
 
         Dim cpeDelegate As ProgramEndDelegate
+
+        If blnProgEndPending Then
+            Return
+        End If
 
         ' lngpreDateTime is an absolute deadline in DateTime ticks. Until it passes, only sweep
         ' updates run.
@@ -31,16 +36,16 @@ Partial Public Class frmMain
 
 
                         If pmPrgManage.intMode = 0 Then
-                            EnqueSend(String.Concat("VOLT ", prPrgData(pmPrgManage.intIndex).dblPreset.ToString("F" + pspPS(intDevAddr).intVolt_Digit.ToString)), SendStateNum.WAIT_ACK)
+                            EnqueSend(String.Concat("VOLT ", prPrgData(pmPrgManage.intIndex).dblPreset.ToString("F" + pspPS(intDevAddr).intVolt_Digit.ToString, System.Globalization.CultureInfo.InvariantCulture)), SendStateNum.WAIT_ACK)
                         ElseIf pmPrgManage.intMode = 1 Then
-                            EnqueSend(String.Concat("CURR ", prPrgData(pmPrgManage.intIndex).dblPreset.ToString("F" + pspPS(intDevAddr).intCurr_Digit.ToString)), SendStateNum.WAIT_ACK)
+                            EnqueSend(String.Concat("CURR ", prPrgData(pmPrgManage.intIndex).dblPreset.ToString("F" + pspPS(intDevAddr).intCurr_Digit.ToString, System.Globalization.CultureInfo.InvariantCulture)), SendStateNum.WAIT_ACK)
                         Else
                             If intEquipmentModel = EquipmentModel.EQUIPMENTMODEL_100kW Then
-                                EnqueSend(String.Concat("POW ", prPrgData(pmPrgManage.intIndex).dblPreset.ToString("F" + pspPS(intDevAddr).intPow_Digit.ToString)), SendStateNum.WAIT_ACK)
+                                EnqueSend(String.Concat("POW ", prPrgData(pmPrgManage.intIndex).dblPreset.ToString("F" + pspPS(intDevAddr).intPow_Digit.ToString, System.Globalization.CultureInfo.InvariantCulture)), SendStateNum.WAIT_ACK)
                             Else
                                 ' Models other than 100kW take the power value scaled by 1000. A
                                 ' preset of 1.5 with intPow_Digit = 1 is sent as "POW 1500.0".
-                                EnqueSend(String.Concat("POW ", (prPrgData(pmPrgManage.intIndex).dblPreset * 1000).ToString("F" + pspPS(intDevAddr).intPow_Digit.ToString)), SendStateNum.WAIT_ACK)
+                                EnqueSend(String.Concat("POW ", (prPrgData(pmPrgManage.intIndex).dblPreset * 1000).ToString("F" + pspPS(intDevAddr).intPow_Digit.ToString, System.Globalization.CultureInfo.InvariantCulture)), SendStateNum.WAIT_ACK)
                             End If
                         End If
 
@@ -50,6 +55,7 @@ Partial Public Class frmMain
                         ' ProgramEndTofrmControl works on frmControl, so it is queued to the
                         ' form's thread. BeginInvoke does not wait for it. Return leaves intIndex
                         ' on the last row and the deadline unchanged.
+                        blnProgEndPending = True
                         Me.BeginInvoke(cpeDelegate)
                         Return
 
@@ -119,6 +125,7 @@ Partial Public Class frmMain
         End If
 
         frmControl.Get_PrgStop()
+        blnProgEndPending = False
 
     End Sub
     Private Sub Timer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer.Tick
@@ -594,6 +601,8 @@ Partial Public Class frmMain
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message & " OpenFile:Exception", Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                ofd.Dispose()
             End Try
         End If
     End Sub
@@ -653,6 +662,8 @@ Partial Public Class frmMain
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message & " OpenFile:Exception", Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                ofd.Dispose()
             End Try
         End If
     End Sub
@@ -691,6 +702,8 @@ Partial Public Class frmMain
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message & " SaveFile:Exception", Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                sfd.Dispose()
             End Try
         End If
     End Sub
