@@ -53,6 +53,8 @@ Partial Public Class frmMain
 		Catch ex As Exception
 			' The message box caption is the assembly name.
 			MessageBox.Show(ex.Message & " SaveFile:Exception", Me.GetType().Assembly.GetName().Name, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+		Finally
+			dlgFile.Dispose()
 		End Try
 
 	End Sub
