@@ -1266,13 +1266,13 @@ Partial Public Class frmMain
     ''' ALM_E2P_READ_ERR_2
     ''' </summary>
     ''' <remarks></remarks>
-    Public Const ALM_E2P_READ_ERR_2 As UInteger = &H80
+    Public Const ALM_E2P_READ_ERR_2 As UInteger = &H8
 
     ''' <summary>
     ''' ALM_E2P_WRITE_ERR_2
     ''' </summary>
     ''' <remarks></remarks>
-    Public Const ALM_E2P_WRITE_ERR_2 As UInteger = &H40
+    Public Const ALM_E2P_WRITE_ERR_2 As UInteger = &H4
 
     'reserved
 
