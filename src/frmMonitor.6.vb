@@ -175,6 +175,7 @@ Partial Public Class frmMonitor
             If 0 = (uintStatus3Old And &H400000) Then
                 uintStatus3Old = psp.uintStatus3
                 AddLog("E0193:PWM_ALM", Color.Red)
+                frmMain.showfrmAlarmReset()
                 If frmMain.blnMsgLng = True Then
                     MessageBox.Show("E0193:PWM_ALM が発生しました。", Me.GetType().Assembly.GetName().Name, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Else
