@@ -203,7 +203,7 @@ Public Class frmProgView
             Case 1
                 ' The designer lays out three columns; one column frees 72 px for the chart, two
                 ' free 36 px.
-                Panel2.Size = New Size(40, Panel2.Size.Height)
+                Panel2.Size = New Size(37, Panel2.Size.Height)
                 ChartProgView.Size = New Size(ChartProgView.Size.Width + 72, ChartProgView.Size.Height)
                 ChartProgView.Location = New Point(Panel2.Size.Width, 0)
             Case 2
@@ -316,6 +316,7 @@ Public Class frmProgView
         Dim dblUppMod As Double
 
         Dim intIndPrev As Integer
+        Dim intIndNext As Integer
         Dim intIndStep As Integer = 1
 
         ChartProgView.SuspendLayout()
@@ -352,12 +353,12 @@ Public Class frmProgView
         If arrayDGMode(0) = 2 Then arrayDGPreset(0) = 0
 
         ' The first point always sits at X = 0. When row 0 is mode 1, the ramp starts from the
-        ' live value in pspCtrl, chosen by the cmbEddProgMode index: 1 current, 2 power, 3
-        ' resistance, otherwise voltage.
+        ' live value in pspCtrl, chosen by the shown program's mode index (cmbEddProgMode2 in
+        ' system mode 2): 1 current, 2 power, 3 resistance, otherwise voltage.
         If arrayDGMode(0) <> 1 Then
             seriesPreset.Points.AddXY(0, arrayDGPreset(0))
         Else
-            Select Case frmControl.cmbEddProgMode.SelectedIndex
+            Select Case If(frmControl.intSystemMode = 2, frmControl.cmbEddProgMode2, frmControl.cmbEddProgMode).SelectedIndex
                 Case 1
                     seriesPreset.Points.AddXY(0, frmControl.pspCtrl.dblCurr)
                 Case 2
@@ -383,6 +384,7 @@ Public Class frmProgView
         ' (0,5) (2,5) (2,10) (5,10) (5,10) (8,0).
         For intIndPrev = 0 To intProgEnd Step intIndStep
 
+            intIndNext = Math.Min(intIndPrev + intIndStep, intProgEnd)
             dblVoltWork = arrayDGPreset(intIndPrev)
             dblTimeWork = arrayDGTime(intIndPrev)
 
@@ -392,9 +394,9 @@ Public Class frmProgView
                 seriesPreset.Points.AddXY(dblTimeWork, dblVoltWork)
             End If
 
-            If intIndPrev <> intProgEnd AndAlso (intIndPrev + intIndStep) <= intProgEnd Then
+            If intIndPrev <> intProgEnd Then
 
-                dblUppMod = arrayDGMode(intIndPrev + intIndStep)
+                dblUppMod = arrayDGMode(intIndNext)
 
                 If dblUppMod = 1 Then
                     seriesPreset.Points.AddXY(dblTimeWork, dblVoltWork)
@@ -404,7 +406,7 @@ Public Class frmProgView
                     If dblUppMod = 2 Then
                         seriesPreset.Points.AddXY(dblTimeWork, 0)
                     Else
-                        seriesPreset.Points.AddXY(dblTimeWork, arrayDGPreset(intIndPrev + intIndStep))
+                        seriesPreset.Points.AddXY(dblTimeWork, arrayDGPreset(intIndNext))
                     End If
                 End If
 
@@ -417,6 +419,9 @@ Public Class frmProgView
                 End If
 
             End If
+
+            ' A shortened final step makes the next pass land on the last row.
+            If intIndPrev <> intProgEnd Then intIndPrev = intIndNext - intIndStep
 
         Next
 
@@ -624,7 +629,7 @@ Public Class frmProgView
             ' cells (0,0) and (2,0).
             If frmControl.intSystemMode = 2 Then
 
-                Select Case frmControl.cmbEddProgMode.SelectedIndex
+                Select Case frmControl.cmbEddProgMode2.SelectedIndex
                     Case 1
                         If frmControl.pspCtrl.dblCurr < CType(frmControl.DataGridCol0(0), Decimal) AndAlso frmControl.DataGridCol2(0) = "SWEEP" Then
                             dblPresetMin = frmControl.pspCtrl.dblCurr
@@ -762,7 +767,7 @@ Public Class frmProgView
 
             Dim decimalCount As Integer = CountChar(txtsecDiv.Text, "."c)
 
-            If decimalCount <= 1 And txtsecDiv.Text <> "" And txtsecDiv.Text <> "." Then
+            If decimalCount <= 1 And txtsecDiv.Text <> "" And txtsecDiv.Text <> "." And IsNumeric(txtsecDiv.Text) Then
 
                 If txtsecDiv.Text = "0" Then
                     txtsecDiv.Text = CStr(0.1)
@@ -806,8 +811,8 @@ Public Class frmProgView
                 txtsecDiv.Text = Format(dblSecDiv, strFormat)
 
             Else
-                ' Malformed input (more than one ".", empty, or only ".") restores the interval in
-                ' use.
+                ' Malformed input (more than one ".", empty, only "." or not a number) restores the
+                ' interval in use.
                 txtsecDiv.Text = Format(ChartProgView.ChartAreas(0).AxisX.MinorGrid.Interval, strFormat)
             End If
         End If
@@ -837,7 +842,7 @@ Public Class frmProgView
                 ' written back.
                 If lbusCount = 1 AndAlso txtMaxPreset.Text.Length = 1 Then
                     GoTo GoTo_LINE0001
-                ElseIf txtMaxPreset.Text <> "" AndAlso txtMaxPreset.Text <> "." Then
+                ElseIf txtMaxPreset.Text <> "" AndAlso txtMaxPreset.Text <> "." AndAlso IsNumeric(txtMaxPreset.Text) Then
                     ' Text and numbers are mixed here, so the text is converted to Double and the
                     ' comparison is numeric. The maximum must exceed the minimum by more than 0.2;
                     ' otherwise it is set to minimum + 0.2. For example, min 0.0 with 0.1 typed
@@ -892,7 +897,7 @@ GoTo_LINE0001:
             If decimalCount <= 1 AndAlso lbusCount <= 1 Then
                 If lbusCount = 1 AndAlso txtMinPreset.Text.Length = 1 Then
                     GoTo GoTo_LINE0001
-                ElseIf txtMinPreset.Text <> "" AndAlso txtMinPreset.Text <> "." Then
+                ElseIf txtMinPreset.Text <> "" AndAlso txtMinPreset.Text <> "." AndAlso IsNumeric(txtMinPreset.Text) Then
                     ' Mirrors the maximum rule: the minimum must stay more than 0.2 below the
                     ' maximum, with a lower limit of -9999.
                     If txtMinPreset.Text < txtMaxPreset.Text - 0.2 Then
@@ -997,6 +1002,7 @@ GoTo_LINE0001:
         ' and adds the series again. The current and power series are kept and only emptied.
         seriesPreset.Dispose()
         seriesPreset = New Series("Preset")
+        seriesPreset.Enabled = (ToolStripMenuItem1.CheckState = Windows.Forms.CheckState.Checked)
 
         Call Chart_Initialize()
 
