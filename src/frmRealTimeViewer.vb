@@ -733,7 +733,7 @@ Public Class frmRealTimeViewer
 
                 Else
 
-                    If txtMaxVolt.Text <> "" AndAlso txtMaxVolt.Text <> "." Then
+                    If txtMaxVolt.Text <> "" AndAlso txtMaxVolt.Text <> "." AndAlso IsNumeric(txtMaxVolt.Text) Then
                         ' The maximum must stay more than 0.2 above the minimum and no higher than
                         ' 9999. A value too close is raised to minimum + 0.2. Example: minimum 10
                         ' and entry 10.1 give 10.2. The minimum is read from its box, which its
@@ -799,7 +799,7 @@ Public Class frmRealTimeViewer
 
 
                 Else
-                    If txtMinVolt.Text <> "" AndAlso txtMinVolt.Text <> "." Then
+                    If txtMinVolt.Text <> "" AndAlso txtMinVolt.Text <> "." AndAlso IsNumeric(txtMinVolt.Text) Then
 
                         ' Mirror rule: the minimum stays more than 0.2 below the maximum and no
                         ' lower than -9999. A value too close becomes maximum - 0.2.
@@ -862,7 +862,7 @@ Public Class frmRealTimeViewer
 
                 Else
 
-                    If txtMaxCurr.Text <> "" AndAlso txtMaxCurr.Text <> "." Then
+                    If txtMaxCurr.Text <> "" AndAlso txtMaxCurr.Text <> "." AndAlso IsNumeric(txtMaxCurr.Text) Then
                         If CDbl(txtMinCurr.Text) + 0.2 < CDbl(txtMaxCurr.Text) Then
                             If 9999 >= CDbl(txtMaxCurr.Text) Then
                                 dblMaxCurr = CDbl(txtMaxCurr.Text)
@@ -921,7 +921,7 @@ Public Class frmRealTimeViewer
 
                 Else
 
-                    If txtMinCurr.Text <> "" AndAlso txtMinCurr.Text <> "." Then
+                    If txtMinCurr.Text <> "" AndAlso txtMinCurr.Text <> "." AndAlso IsNumeric(txtMinCurr.Text) Then
 
                         If CDbl(txtMinCurr.Text) < CDbl(txtMaxCurr.Text) - 0.2 Then
                             If -9999 <= CDbl(txtMinCurr.Text) Then
@@ -980,7 +980,7 @@ Public Class frmRealTimeViewer
 
                 Else
 
-                    If txtMaxPow.Text <> "" AndAlso txtMaxPow.Text <> "." Then
+                    If txtMaxPow.Text <> "" AndAlso txtMaxPow.Text <> "." AndAlso IsNumeric(txtMaxPow.Text) Then
                         If CDbl(txtMinPow.Text) + 0.2 < CDbl(txtMaxPow.Text) Then
                             If 9999 >= CDbl(txtMaxPow.Text) Then
                                 dblMaxPow = CDbl(txtMaxPow.Text)
@@ -1038,7 +1038,7 @@ Public Class frmRealTimeViewer
 
                 Else
 
-                    If txtMinPow.Text <> "" AndAlso txtMinPow.Text <> "." Then
+                    If txtMinPow.Text <> "" AndAlso txtMinPow.Text <> "." AndAlso IsNumeric(txtMinPow.Text) Then
 
                         If CDbl(txtMinPow.Text) < CDbl(txtMaxPow.Text) - 0.2 Then
                             If -9999 <= CDbl(txtMinPow.Text) Then
