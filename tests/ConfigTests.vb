@@ -102,11 +102,21 @@ Public Class ConfigTests
             ' 下限が上限以上なら上限の 1 つ下に直る
             Assert.Equal(99.9999D, app.Ui(Function() CDec(Cfg.txtSoftVoltmin.Text)))
             app.Ui(Sub() AppHarness.TypeEnter(Cfg, "txtSoftVoltmin", "10"))
+            ' 打ちかけのプリセット（"."）は色の判定から外す
+            app.Ui(Sub() AppHarness.Forms.frmControl.txtPreset.Text = ".")
             Click(app, "btnOk")
             Assert.True(AppHarness.Settings.chkSoftVoltLim AndAlso AppHarness.Settings.SoftVoltMAX = 100 AndAlso AppHarness.Settings.SoftVoltMAXEna)
             Assert.Contains("(" & 10.0.ToString("F4") & "V to " & 100.0.ToString("F4") & "V)", app.Ui(Function() app.Main.ToolStripStatusLabel1.Text))
             app.Ui(Sub() AppHarness.TypeEnter(AppHarness.Forms.frmControl, "txtPreset", "200"))
             Assert.True(app.WaitFor(Function() app.Device("VOLT") = 100))
+            ' 数値でない上限を Enter で確定したあとも、Enter なしで離れた入力は保存値に戻る
+            OpenConfig(app, 2)
+            app.Ui(Sub()
+                       AppHarness.TypeEnter(Cfg, "txtSoftVoltMAX", "abc")
+                       Cfg.txtSoftVoltmin.Text = "7"
+                       AppHarness.Raise(Cfg.txtSoftVoltmin, "OnLostFocus", EventArgs.Empty)
+                   End Sub)
+            Assert.Equal({"100.0000", "10.0000"}, app.Ui(Function() {Cfg.txtSoftVoltMAX.Text, Cfg.txtSoftVoltmin.Text}))
         End Using
     End Sub
 

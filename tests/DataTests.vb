@@ -131,6 +131,11 @@ Public Class ImportTests
             IO.File.WriteAllText(bom, "1.5,a" & vbLf & "2.5,b" & vbLf, Text.Encoding.UTF8)
             Import(app, "tsmiImpMeasDataInt", bom, "1", "1")
             Assert.Equal({"1.5000", "2.5000", ""}, app.Ui(Function() {Ctl.DataGridView1(0, 0).Value, Ctl.DataGridView1(0, 1).Value, Ctl.DataGridView1(0, 2).Value}))
+            ' 見出しのあとの空行：改行コードは最初の 1 つで数え、行の位置がずれない
+            Dim blank = IO.Path.Combine(dir, "blank.csv")
+            IO.File.WriteAllText(blank, "V,A" & vbCrLf & vbCrLf & "3.5,a" & vbCrLf & "4.5,b" & vbCrLf)
+            Import(app, "tsmiImpMeasDataInt", blank, "3", "1")
+            Assert.Equal({"3.5000", "4.5000", ""}, app.Ui(Function() {Ctl.DataGridView1(0, 0).Value, Ctl.DataGridView1(0, 1).Value, Ctl.DataGridView1(0, 2).Value}))
             ' 1 行目（見出し）の電圧欄は数値でない：メッセージを出し、何も取り込まない
             Import(app, "tsmiImpMeasDataInt", file, "1")
             Assert.True(app.MessageSeen("6列の1行目に不正な値があります"))

@@ -73,6 +73,9 @@ Public Class FunctionTests
             Open(app)
             app.Ui(Sub()
                        AppHarness.TypeEnter(Fn, "TxtVoltSlewRis", "2.5")
+                       ' 確定した値のあとに数値でない入力を Enter すると受信値に戻り、送らない
+                       AppHarness.TypeEnter(Fn, "TxtVoltSlewFall", "5")
+                       AppHarness.TypeEnter(Fn, "TxtVoltSlewFall", "abc")
                        AppHarness.TypeEnter(Fn, "TxtCurrSlewRis", "500")
                        Fn.CmbOutpPon.SelectedIndex = 1
                        AppHarness.TypeEnter(Fn, "TxtSystCommLanIpad1", "10")

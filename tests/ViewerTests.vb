@@ -133,6 +133,9 @@ Public Class ViewerTests
                        PickColour(rv, "ToolStripMenuItem6", Color.Magenta)
                    End Sub)
             Assert.Equal({51.0, 20, 0}, app.Ui(Function() {area.AxisX.Maximum, area.AxisY.Maximum, area.AxisY.Minimum}))
+            ' 数値にならない入力（"-."）は前の値に戻す
+            app.Ui(Sub() TypeReturn(rv, "txtMaxVolt", "-."))
+            Assert.Equal({"20.0", "20"}, app.Ui(Function() {rv.txtMaxVolt.Text, area.AxisY.Maximum.ToString}))
             Assert.True(app.WaitFor(Function() volt.Points.Count = 51, 40))
             Thread.Sleep(1500)
             Assert.Equal(51, app.Ui(Function() volt.Points.Count))
