@@ -49,7 +49,7 @@ Partial Public Class frmControl
     '///////////////////////////////////////////////////////////////////////////////
     'グリッドをクリックしたら現在のY座標をTextに表す
     '///////////////////////////////////////////////////////////////////////////////
-    Private Sub DataGridView2_oll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellEnter
+    Private Sub DataGridView2_CellEnter_ScrollRow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellEnter
         ' Adds one so the box shows the same number the user would type on Enter.
         txtScrollRow.Text = (DataGridView2.CurrentCellAddress.Y + 1).ToString
     End Sub

@@ -628,7 +628,7 @@ Partial Public Class frmControl
     ''' Handles CellMouseUp, so SelectedRows already includes the clicked row when the plot
     ''' highlight is redrawn.
     ''' </summary>
-    Private Sub DataGridView1_CellMouseDown(sender As System.Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseUp
+    Private Sub DataGridView1_CellMouseUp(sender As System.Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseUp
         If frmProgView.Visible = True Then
             Dim r As DataGridViewRow
 
@@ -648,7 +648,7 @@ Partial Public Class frmControl
         End If
     End Sub
 
-    Private Sub DataGridView2_CellMouseDown(sender As System.Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView2.CellMouseUp
+    Private Sub DataGridView2_CellMouseUp(sender As System.Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView2.CellMouseUp
         If frmProgView.Visible = True Then
             Dim r As DataGridViewRow
 

@@ -3,7 +3,7 @@ Imports System.Globalization
 Partial Public Class frmControl
     Inherits System.Windows.Forms.Form
 
-    Private Sub cmbPrgMode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbEddProgMode.SelectedIndexChanged
+    Private Sub cmbEddProgMode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbEddProgMode.SelectedIndexChanged
 
         blnImportBeforeChk = True
 
@@ -130,7 +130,7 @@ Partial Public Class frmControl
     ''' This works like the internal handler, but it uses DataGridView2, the DataGridCol arrays,
     ''' intPreEddModeExt and blnExtEdit.
     ''' </summary>
-    Private Sub cmbPrgMode_SelectedIndexChanged2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbEddProgMode2.SelectedIndexChanged
+    Private Sub cmbEddProgMode2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbEddProgMode2.SelectedIndexChanged
 
         blnImportBeforeChk = True
 

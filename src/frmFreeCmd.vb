@@ -55,7 +55,7 @@ Public Class frmFreeCmd
 
     End Sub
 
-    Private Sub txtEddProgName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSend.KeyPress
+    Private Sub txtSend_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSend.KeyPress
         Try
             If "0"c <= e.KeyChar AndAlso e.KeyChar <= "9"c Then Exit Sub
             If "a"c <= e.KeyChar AndAlso e.KeyChar <= "z"c Then Exit Sub

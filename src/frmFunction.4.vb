@@ -405,7 +405,7 @@ Partial Public Class frmFunction
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFncOpen.Click
+    Private Sub btnFncOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFncOpen.Click
 
         Dim fd As New OpenFileDialog
         Dim filename As String

@@ -122,7 +122,7 @@ Partial Public Class frmMain
     ''' Opens Manual.pdf through the shell's file association, after checking for two App Paths
     ''' registry entries.
     ''' </summary>
-    Private Sub ToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiManual.Click
+    Private Sub tsmiManual_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiManual.Click
         Dim strFile As String
         Dim strAppPath As String
         Dim psi As New System.Diagnostics.ProcessStartInfo()

@@ -825,7 +825,7 @@ Public Class frmProgView
 
     End Sub
 
-    Private Sub txtMaxVolt_KeyPress(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMaxPreset.KeyPress
+    Private Sub txtMaxPreset_KeyPress(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMaxPreset.KeyPress
 
         Dim KeyAscii As Short = CShort(Asc(eventArgs.KeyChar))
 
@@ -875,7 +875,7 @@ GoTo_LINE0001:
 
     End Sub
 
-    Private Sub txtMaxVolt_LostFocus() Handles txtMaxPreset.LostFocus
+    Private Sub txtMaxPreset_LostFocus() Handles txtMaxPreset.LostFocus
 
         txtMaxPreset.Text = Format(dblMaxPreset, strFormat)
         If ToolStripMenuItem11.CheckState = Windows.Forms.CheckState.Unchecked Then
@@ -883,7 +883,7 @@ GoTo_LINE0001:
         End If
     End Sub
 
-    Private Sub txtMinVolt_KeyPress(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMinPreset.KeyPress
+    Private Sub txtMinPreset_KeyPress(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMinPreset.KeyPress
 
         Dim KeyAscii As Short = CShort(Asc(eventArgs.KeyChar))
         If (eventArgs.KeyChar < "0" Or eventArgs.KeyChar > "9") AndAlso eventArgs.KeyChar <> vbBack AndAlso eventArgs.KeyChar <> "." AndAlso eventArgs.KeyChar <> "-" Then
@@ -924,7 +924,7 @@ GoTo_LINE0001:
         End If
     End Sub
 
-    Private Sub txtMinVolt_LostFocus() Handles txtMinPreset.LostFocus
+    Private Sub txtMinPreset_LostFocus() Handles txtMinPreset.LostFocus
 
         txtMinPreset.Text = Format(dblMinPreset, strFormat)
         If ToolStripMenuItem11.CheckState = Windows.Forms.CheckState.Unchecked Then
@@ -1443,7 +1443,7 @@ GoTo_LINE0001:
 
     End Sub
 
-    Private Sub Chart1_GetToolTipText(ByVal sender As Object, ByVal e As System.Windows.Forms.DataVisualization.Charting.ToolTipEventArgs) Handles ChartProgView.GetToolTipText
+    Private Sub ChartProgView_GetToolTipText(ByVal sender As Object, ByVal e As System.Windows.Forms.DataVisualization.Charting.ToolTipEventArgs) Handles ChartProgView.GetToolTipText
         If e.HitTestResult.ChartElementType = ChartElementType.DataPoint Then
             Dim i As Integer = e.HitTestResult.PointIndex
             Dim dp As DataPoint = e.HitTestResult.Series.Points(i)

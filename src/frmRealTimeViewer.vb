@@ -704,7 +704,7 @@ Public Class frmRealTimeViewer
     End Sub
 
 
-    Private Sub txtMaxVolt_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMaxVolt.KeyPress
+    Private Sub txtMaxVolt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMaxVolt.KeyPress
 
         Dim keyascii As Short = Asc(e.KeyChar)
 
@@ -773,7 +773,7 @@ Public Class frmRealTimeViewer
         txtMaxVolt.Text = Format(dblMaxVolt, strFormat)
     End Sub
 
-    Private Sub txtMinVolt_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMinVolt.KeyPress
+    Private Sub txtMinVolt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMinVolt.KeyPress
 
         Dim keyascii As Short = Asc(e.KeyChar)
 
@@ -835,9 +835,9 @@ Public Class frmRealTimeViewer
     End Sub
 
     ''' <summary>
-    ''' Same rules as txtMaxVolt_KeyPress1, applied to the current range.
+    ''' Same rules as txtMaxVolt_KeyPress, applied to the current range.
     ''' </summary>
-    Private Sub txtMaxCurr_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMaxCurr.KeyPress
+    Private Sub txtMaxCurr_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMaxCurr.KeyPress
 
         Dim keyascii As Short = Asc(e.KeyChar)
 
@@ -894,9 +894,9 @@ Public Class frmRealTimeViewer
     End Sub
 
     ''' <summary>
-    ''' Same rules as txtMinVolt_KeyPress1, applied to the current range.
+    ''' Same rules as txtMinVolt_KeyPress, applied to the current range.
     ''' </summary>
-    Private Sub txtMinCurr_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMinCurr.KeyPress
+    Private Sub txtMinCurr_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMinCurr.KeyPress
 
         Dim keyascii As Short = Asc(e.KeyChar)
 
@@ -953,9 +953,9 @@ Public Class frmRealTimeViewer
     End Sub
 
     ''' <summary>
-    ''' Same rules as txtMaxVolt_KeyPress1, applied to the power range.
+    ''' Same rules as txtMaxVolt_KeyPress, applied to the power range.
     ''' </summary>
-    Private Sub txtMaxPow_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMaxPow.KeyPress
+    Private Sub txtMaxPow_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMaxPow.KeyPress
 
         Dim keyascii As Short = Asc(e.KeyChar)
 
@@ -1011,9 +1011,9 @@ Public Class frmRealTimeViewer
     End Sub
 
     ''' <summary>
-    ''' Same rules as txtMinVolt_KeyPress1, applied to the power range.
+    ''' Same rules as txtMinVolt_KeyPress, applied to the power range.
     ''' </summary>
-    Private Sub txtMinPow_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMinPow.KeyPress
+    Private Sub txtMinPow_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMinPow.KeyPress
 
         Dim keyascii As Short = Asc(e.KeyChar)
 
@@ -1234,7 +1234,7 @@ Public Class frmRealTimeViewer
 
     End Sub
 
-    Private Sub Chart1_GetToolTipText(ByVal sender As Object, ByVal e As System.Windows.Forms.DataVisualization.Charting.ToolTipEventArgs) Handles ChartRealtime.GetToolTipText
+    Private Sub ChartRealtime_GetToolTipText(ByVal sender As Object, ByVal e As System.Windows.Forms.DataVisualization.Charting.ToolTipEventArgs) Handles ChartRealtime.GetToolTipText
 
         Try
 
