@@ -257,7 +257,7 @@ Partial Public Class frmMain
         'タイマースタート
         Timer.Enabled = True
 
-        tmMagange.lngMeas = 0
+        tmManage.lngMeas = 0
 
         ' フラグの設定
         mfLogData.blnInitDone = False

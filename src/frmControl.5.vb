@@ -90,7 +90,7 @@ Partial Public Class frmControl
             If frmMain.GetOpt_Enable = True AndAlso frmMain.GetSts_RESTART_STS() <> 0 Then
                 ' The restart/continue choice is offered only with the option enabled and a
                 ' nonzero restart status from the device.
-                Dim blnResume As frmResumableMBox
+                Dim dlgResume As frmResumableMBox
                 Dim drResume As DialogResult
 
                 Dim strMsg As String
@@ -110,14 +110,14 @@ Partial Public Class frmControl
                     strResume3 = "No"
                 End If
 
-                blnResume = New frmResumableMBox
+                dlgResume = New frmResumableMBox
 
                 ' setup
-                blnResume.Message = strMsg
-                blnResume.SetButtonText(strResume1, strResume2, strResume3)
+                dlgResume.Message = strMsg
+                dlgResume.SetButtonText(strResume1, strResume2, strResume3)
 
-                drResume = blnResume.ShowDialog()
-                blnResume.Dispose()
+                drResume = dlgResume.ShowDialog()
+                dlgResume.Dispose()
                 ' Yes sends RUN 1 and No sends RUN 2. Any other result sends nothing.
                 If drResume = DialogResult.Yes Then
                     frmMain.EnqueSend("OUTP:RUN 1", frmMain.SendStateNum.PROG_RUN)

@@ -329,16 +329,16 @@ Partial Public Class frmMain
                         ' range commands, SW_MANU_SWEEP (100) for the rest.
                         If ssnStat = SendStateNum.REQ_IDN Then
                             blnRcvTimeOut = False
-                            tmMagange.lngTmo = 10
+                            tmManage.lngTmo = 10
                         ElseIf ssnStat = SendStateNum.SET_PROG_PRE OrElse ssnStat = SendStateNum.SET_PROG OrElse
                             ssnStat = SendStateNum.SET_PROG_DEL OrElse ssnStat = SendStateNum.SET_VOLT_RANG OrElse
                             ssnStat = SendStateNum.SET_CURR_RANG OrElse ssnStat = SendStateNum.SET_PROG_ROW OrElse
                             ssnStat = SendStateNum.REQ_PROG OrElse ssnStat = SendStateNum.REQ_PROG_SEL Then
                             blnRcvTimeOut = False
-                            tmMagange.lngTmo = 2000
+                            tmManage.lngTmo = 2000
                         Else
                             blnRcvTimeOut = False
-                            tmMagange.lngTmo = SW_MANU_SWEEP
+                            tmManage.lngTmo = SW_MANU_SWEEP
                         End If
 
                         ' The wait ends only when another thread sets receiveDone; blnRcvTimeOut,
@@ -518,7 +518,7 @@ Partial Public Class frmMain
                 EnqueSend("OUTP:PROG:LOOP?", SendStateNum.REQ_PROG_LOOP)
 
                 ' Set once everything is queued, while most replies may still be pending.
-                tmMagange.lngMeas = 40
+                tmManage.lngMeas = 40
             End If
         End If
     End Sub

@@ -188,7 +188,7 @@ Partial Public Class frmMain
         Timer.Enabled = True
 
         ' 測定の待機時間
-        tmMagange.lngMeas = 0
+        tmManage.lngMeas = 0
 
         ' Program Controlをクリア
         pmPrgManage.pcProgramCtrl = ProgramCtrlNum.CTRL_NONE ' Program Run Control 2013/1/12

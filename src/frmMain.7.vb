@@ -133,11 +133,11 @@ Partial Public Class frmMain
         swMainTimer.Reset()
         swMainTimer.Start()
         ' タイマーチェック
-        If 0 < tmMagange.lngTmo Then
+        If 0 < tmManage.lngTmo Then
             ' lngTmo counts Timer ticks, and zero means disarmed. On expiry the timeout flag is
             ' set before receiveDone, so a waiter that wakes already sees blnRcvTimeOut as True.
-            tmMagange.lngTmo = tmMagange.lngTmo - 1
-            If tmMagange.lngTmo <= 0 Then
+            tmManage.lngTmo = tmManage.lngTmo - 1
+            If tmManage.lngTmo <= 0 Then
                 blnRcvTimeOut = True
                 receiveDone.Set()
             End If

@@ -257,7 +257,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             ' 解析できない応答は捨てる
         Finally
-            tmMagange.lngTmo = 0
+            tmManage.lngTmo = 0
             receiveDone.Set()
         End Try
     End Sub

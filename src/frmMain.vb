@@ -1640,7 +1640,7 @@ Partial Public Class frmMain
     ''' Time管理
     ''' </summary>
     ''' <remarks></remarks>
-    Private tmMagange As TimeManager
+    Private tmManage As TimeManager
 
     ''' <summary>
     ''' アプリケーシ日状態

@@ -835,12 +835,12 @@ Public Class frmProgView
         If KeyAscii = 13 Then
 
             Dim decimalCount As Integer = CountChar(txtMaxPreset.Text, "."c)
-            Dim lbusCount As Integer = CountChar(txtMaxPreset.Text, "-"c)
+            Dim minusCount As Integer = CountChar(txtMaxPreset.Text, "-"c)
 
-            If decimalCount <= 1 AndAlso lbusCount <= 1 Then
+            If decimalCount <= 1 AndAlso minusCount <= 1 Then
                 ' A lone "-", an empty box or "." is not a number, so the last accepted value is
                 ' written back.
-                If lbusCount = 1 AndAlso txtMaxPreset.Text.Length = 1 Then
+                If minusCount = 1 AndAlso txtMaxPreset.Text.Length = 1 Then
                     GoTo GoTo_LINE0001
                 ElseIf txtMaxPreset.Text <> "" AndAlso txtMaxPreset.Text <> "." AndAlso IsNumeric(txtMaxPreset.Text) Then
                     ' Text and numbers are mixed here, so the text is converted to Double and the
@@ -892,10 +892,10 @@ GoTo_LINE0001:
         If KeyAscii = 13 Then
 
             Dim decimalCount As Integer = CountChar(txtMinPreset.Text, "."c)
-            Dim lbusCount As Integer = CountChar(txtMinPreset.Text, "-"c)
+            Dim minusCount As Integer = CountChar(txtMinPreset.Text, "-"c)
 
-            If decimalCount <= 1 AndAlso lbusCount <= 1 Then
-                If lbusCount = 1 AndAlso txtMinPreset.Text.Length = 1 Then
+            If decimalCount <= 1 AndAlso minusCount <= 1 Then
+                If minusCount = 1 AndAlso txtMinPreset.Text.Length = 1 Then
                     GoTo GoTo_LINE0001
                 ElseIf txtMinPreset.Text <> "" AndAlso txtMinPreset.Text <> "." AndAlso IsNumeric(txtMinPreset.Text) Then
                     ' Mirrors the maximum rule: the minimum must stay more than 0.2 below the

@@ -716,18 +716,18 @@ Public Class frmRealTimeViewer
 
         If keyascii = 13 Then
 
-            Dim CntCanma1 As Integer
-            Dim CntCanma2 As Integer
-            CntCanma1 = CountChar(txtMaxVolt.Text, "."c)
-            CntCanma2 = CountChar(txtMaxVolt.Text, "-"c)
+            Dim decimalCount As Integer
+            Dim minusCount As Integer
+            decimalCount = CountChar(txtMaxVolt.Text, "."c)
+            minusCount = CountChar(txtMaxVolt.Text, "-"c)
 
             ' More than one '.' or '-', a lone '-', an empty box or a lone '.' restores the stored
             ' value.
-            If CntCanma1 > 1 Or CntCanma2 > 1 Then
+            If decimalCount > 1 Or minusCount > 1 Then
                 txtMaxVolt.Text = Format(dblMaxVolt, strFormat)
             Else
 
-                If CntCanma2 = 1 AndAlso txtMaxVolt.Text.Length = 1 Then
+                If minusCount = 1 AndAlso txtMaxVolt.Text.Length = 1 Then
 
                     txtMaxVolt.Text = Format(dblMaxVolt, strFormat)
 
@@ -784,16 +784,16 @@ Public Class frmRealTimeViewer
         If keyascii = 13 Then
 
 
-            Dim CntCanma1 As Integer
-            Dim CntCanma2 As Integer
-            CntCanma1 = CountChar(txtMinVolt.Text, "."c)
-            CntCanma2 = CountChar(txtMinVolt.Text, "-"c)
+            Dim decimalCount As Integer
+            Dim minusCount As Integer
+            decimalCount = CountChar(txtMinVolt.Text, "."c)
+            minusCount = CountChar(txtMinVolt.Text, "-"c)
 
-            If CntCanma1 > 1 Or CntCanma2 > 1 Then
+            If decimalCount > 1 Or minusCount > 1 Then
                 txtMinVolt.Text = Format(dblMinVolt, strFormat)
             Else
 
-                If CntCanma2 = 1 AndAlso txtMinVolt.Text.Length = 1 Then
+                If minusCount = 1 AndAlso txtMinVolt.Text.Length = 1 Then
 
                     txtMinVolt.Text = Format(dblMinVolt, strFormat)
 
@@ -847,15 +847,15 @@ Public Class frmRealTimeViewer
 
         If keyascii = 13 Then
 
-            Dim CntCanma1 As Integer
-            Dim CntCanma2 As Integer
-            CntCanma1 = CountChar(txtMaxCurr.Text, "."c)
-            CntCanma2 = CountChar(txtMaxCurr.Text, "-"c)
+            Dim decimalCount As Integer
+            Dim minusCount As Integer
+            decimalCount = CountChar(txtMaxCurr.Text, "."c)
+            minusCount = CountChar(txtMaxCurr.Text, "-"c)
 
-            If CntCanma1 > 1 Or CntCanma2 > 1 Then
+            If decimalCount > 1 Or minusCount > 1 Then
                 txtMaxCurr.Text = Format(dblMaxCurr, strFormat)
             Else
-                If CntCanma2 = 1 AndAlso txtMaxCurr.Text.Length = 1 Then
+                If minusCount = 1 AndAlso txtMaxCurr.Text.Length = 1 Then
 
                     txtMaxCurr.Text = Format(dblMaxCurr, strFormat)
 
@@ -906,15 +906,15 @@ Public Class frmRealTimeViewer
 
         If keyascii = 13 Then
 
-            Dim CntCanma1 As Integer
-            Dim CntCanma2 As Integer
-            CntCanma1 = CountChar(txtMinCurr.Text, "."c)
-            CntCanma2 = CountChar(txtMinCurr.Text, "-"c)
+            Dim decimalCount As Integer
+            Dim minusCount As Integer
+            decimalCount = CountChar(txtMinCurr.Text, "."c)
+            minusCount = CountChar(txtMinCurr.Text, "-"c)
 
-            If CntCanma1 > 1 Or CntCanma2 > 1 Then
+            If decimalCount > 1 Or minusCount > 1 Then
                 txtMinCurr.Text = Format(dblMinCurr, strFormat)
             Else
-                If CntCanma2 = 1 AndAlso txtMinCurr.Text.Length = 1 Then
+                If minusCount = 1 AndAlso txtMinCurr.Text.Length = 1 Then
 
                     txtMinCurr.Text = Format(dblMinCurr, strFormat)
 
@@ -965,15 +965,15 @@ Public Class frmRealTimeViewer
 
         If keyascii = 13 Then
 
-            Dim CntCanma1 As Integer
-            Dim CntCanma2 As Integer
-            CntCanma1 = CountChar(txtMaxPow.Text, "."c)
-            CntCanma2 = CountChar(txtMaxPow.Text, "-"c)
+            Dim decimalCount As Integer
+            Dim minusCount As Integer
+            decimalCount = CountChar(txtMaxPow.Text, "."c)
+            minusCount = CountChar(txtMaxPow.Text, "-"c)
 
-            If CntCanma1 > 1 Or CntCanma2 > 1 Then
+            If decimalCount > 1 Or minusCount > 1 Then
                 txtMaxPow.Text = Format(dblMaxPow, strFormat)
             Else
-                If CntCanma2 = 1 AndAlso txtMaxPow.Text.Length = 1 Then
+                If minusCount = 1 AndAlso txtMaxPow.Text.Length = 1 Then
 
                     txtMaxPow.Text = Format(dblMaxPow, strFormat)
 
@@ -1023,15 +1023,15 @@ Public Class frmRealTimeViewer
 
         If keyascii = 13 Then
 
-            Dim CntCanma1 As Integer
-            Dim CntCanma2 As Integer
-            CntCanma1 = CountChar(txtMinPow.Text, "."c)
-            CntCanma2 = CountChar(txtMinPow.Text, "-"c)
+            Dim decimalCount As Integer
+            Dim minusCount As Integer
+            decimalCount = CountChar(txtMinPow.Text, "."c)
+            minusCount = CountChar(txtMinPow.Text, "-"c)
 
-            If CntCanma1 > 1 Or CntCanma2 > 1 Then
+            If decimalCount > 1 Or minusCount > 1 Then
                 txtMinPow.Text = Format(dblMinPow, strFormat)
             Else
-                If CntCanma2 = 1 AndAlso txtMinPow.Text.Length = 1 Then
+                If minusCount = 1 AndAlso txtMinPow.Text.Length = 1 Then
 
                     txtMinPow.Text = Format(dblMinPow, strFormat)
 
