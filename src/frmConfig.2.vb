@@ -211,7 +211,7 @@ Partial Public Class frmConfig
         chkAutoScale.Checked = My.Settings.Item("ProgAutoScale")
 
         '言語指定状況を反映
-        If CType(frmMain.blnMsgLng, Boolean) = True Then
+        If frmMain.blnMsgLng = True Then
 
             rbtnJpn.Checked = True
         Else

@@ -13,8 +13,8 @@ Partial Public Class frmControl
 
                 If CInt(txtScrollRow.Text) < 1 Then
                     txtScrollRow.Text = "1"
-                ElseIf CInt(txtScrollRow.Text) > 1048576 Then
-                    txtScrollRow.Text = CInt(1048576).ToString
+                ElseIf CInt(txtScrollRow.Text) > frmMain.PRG_ROW_SHOW_MAX Then
+                    txtScrollRow.Text = frmMain.PRG_ROW_SHOW_MAX.ToString
                 End If
 
                 ' Typed numbers start at one but grid rows start at zero. A number past the last

@@ -626,7 +626,7 @@ Partial Public Class frmMain
                 index += 1
 
                 intPoint = intPos + 1
-                intPos = strWord.ToString.IndexOfAny(CType(strTab.ToCharArray, Char()), intPoint)
+                intPos = strWord.ToString.IndexOfAny(strTab.ToCharArray, intPoint)
                 If (intPos > 0) Then
                     strDataArr(index) = strWord.ToString.Substring(intPoint, intPos - intPoint)
                 Else

@@ -851,7 +851,7 @@ Public Class frmProgView
                         If txtMaxPreset.Text <= 9999 Then
                             dblMaxPreset = CDbl(txtMaxPreset.Text)
                         Else
-                            dblMaxPreset = CDbl(9999)
+                            dblMaxPreset = 9999
                         End If
                     Else
                         dblMaxPreset = txtMinPreset.Text + 0.2
