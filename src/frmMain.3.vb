@@ -596,9 +596,9 @@ Partial Public Class frmMain
         Catch ex As Exception
         End Try
         If sockClient.Connected Then
-            ' Asks for up to PRG_LOOP_MAX (65535) bytes at offset 0. soClientRcv.bytBuff must be
+            ' Asks for up to StateObject.buffsize (65535) bytes at offset 0. soClientRcv.bytBuff must be
             ' at least that long, or BeginReceive throws ArgumentOutOfRangeException.
-            sockClient.BeginReceive(soClientRcv.bytBuff, 0, PRG_LOOP_MAX, SocketFlags.None, AddressOf ReceiveCallback, soClientRcv)
+            sockClient.BeginReceive(soClientRcv.bytBuff, 0, StateObject.buffsize, SocketFlags.None, AddressOf ReceiveCallback, soClientRcv)
         End If
     End Sub
 

@@ -115,8 +115,7 @@ Partial Public Class frmMain
 
                 ' Re-armed only after this chunk is fully handled, because every receive reuses
                 ' bytBuff. bytBuff must hold at least 65535 bytes.
-                Const intRowMAX As Integer = 65535
-                sockClient.BeginReceive(soClientRcv.bytBuff, 0, intRowMAX, System.Net.Sockets.SocketFlags.None, AddressOf ReceiveCallback, sockClient)  'データが届いたときのコールバックを設定する
+                sockClient.BeginReceive(soClientRcv.bytBuff, 0, StateObject.buffsize, System.Net.Sockets.SocketFlags.None, AddressOf ReceiveCallback, sockClient)  'データが届いたときのコールバックを設定する
 
             Else
                 ClosePopupMessage()
@@ -129,8 +128,7 @@ Partial Public Class frmMain
                 Try
                     blnRcvHead = False
                     soClientRcv.sb.Length = 0
-                    Const intRowMAX As Integer = 65535
-                    sockClient.BeginReceive(soClientRcv.bytBuff, 0, intRowMAX, System.Net.Sockets.SocketFlags.None, AddressOf ReceiveCallback, sockClient)
+                    sockClient.BeginReceive(soClientRcv.bytBuff, 0, StateObject.buffsize, System.Net.Sockets.SocketFlags.None, AddressOf ReceiveCallback, sockClient)
                 Catch
                 End Try
             End If

@@ -326,7 +326,7 @@ Partial Public Class frmMain
                     End If
                     Do While True
                         ' Timeout per command kind: 10 for *IDN?, 2000 for program transfer and
-                        ' range commands, SW_MANU_SWEEP (100) for the rest.
+                        ' range commands, TIM_TMO (100) for the rest.
                         If ssnStat = SendStateNum.REQ_IDN Then
                             blnRcvTimeOut = False
                             tmManage.lngTmo = 10
@@ -338,7 +338,7 @@ Partial Public Class frmMain
                             tmManage.lngTmo = 2000
                         Else
                             blnRcvTimeOut = False
-                            tmManage.lngTmo = SW_MANU_SWEEP
+                            tmManage.lngTmo = TIM_TMO
                         End If
 
                         ' The wait ends only when another thread sets receiveDone; blnRcvTimeOut,
