@@ -833,11 +833,12 @@ Public Class frmImport
         Catch ex As Exception  'インポート中に失敗したら該当行番号と列情報を提示する
 
             waitDlg.Close()
+            ' Both copy routines switch these flags for the copy; a failed copy restores them.
+            frmMain.blnProgUpdate = False
+            frmControl.blnCheckCell = True
 
             If frmMain.intImportType = 2 Then        'ソフトからのインポート
                 frmControl.blnCellValueChangeDisable = False
-                frmMain.blnProgUpdate = False
-                frmControl.blnCheckCell = True
                 SendMessage(New HandleRef(frmControl.DataGridView1, frmControl.DataGridView1.Handle), WM_SETREDRAW, New IntPtr(1), IntPtr.Zero)
                 frmControl.DataGridView1.Invalidate()
 
@@ -854,8 +855,6 @@ Public Class frmImport
 
             Else                                     '外部ステップ（ウインドウ）からのインポート
                 frmControl.blnCellValueChangeDisable = False
-                frmMain.blnProgUpdate = False
-                frmControl.blnCheckCell = True
                 SendMessage(New HandleRef(frmControl.DataGridView2, frmControl.DataGridView2.Handle), WM_SETREDRAW, New IntPtr(1), IntPtr.Zero)
                 frmControl.DataGridView2.Invalidate()
 

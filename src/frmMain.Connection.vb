@@ -596,8 +596,8 @@ Partial Public Class frmMain
         Catch ex As Exception
         End Try
         If sockClient.Connected Then
-            ' Asks for up to StateObject.buffsize (65535) bytes at offset 0. soClientRcv.bytBuff must be
-            ' at least that long, or BeginReceive throws ArgumentOutOfRangeException.
+            ' Asks for up to StateObject.buffsize (65535) bytes at offset 0. soClientRcv.bytBuff
+            ' must be at least that long, or BeginReceive throws ArgumentOutOfRangeException.
             sockClient.BeginReceive(soClientRcv.bytBuff, 0, StateObject.buffsize, SocketFlags.None, AddressOf ReceiveCallback, soClientRcv)
         End If
     End Sub
