@@ -15,7 +15,7 @@ Public Class CMyMMFile
         _mmf = MemoryMappedFile.CreateFromFile(_file_path, FileMode.Open, Nothing, 0, MemoryMappedFileAccess.Read)
     End Sub
     Public Function GetLine(start As Integer, size As Integer) As String
-        Using acr = _mmf.CreateViewAccessor(start, size, MemoryMappedFileAccess.Read)
+        Using acr = _mmf.CreateViewAccessor(start, size - _new_line, MemoryMappedFileAccess.Read)
             ' Keeps size minus _new_line bytes so the line ending is dropped; size 12 with
             ' _new_line 2 gives 10 bytes.
             Dim buff As Byte() = New Byte(size - (_new_line + 1)) {}
@@ -31,7 +31,7 @@ Public Class CMyMMFile
         If (size <= 2) Then
             Return ""
         End If
-        Using acr = _mmf.CreateViewAccessor(start, size, MemoryMappedFileAccess.Read)
+        Using acr = _mmf.CreateViewAccessor(start, size - _new_line, MemoryMappedFileAccess.Read)
             Dim buff As Byte() = New Byte(size - (_new_line + 1)) {}
             For i = 0 To size - (1 + _new_line)
                 buff(i) = acr.ReadByte(i)

@@ -138,9 +138,9 @@ Public Class frmImport
                 ' 7. Every line is assumed to end with the same break as the first one.
                 cur_byte_count = cur_byte_count + Encoding.GetEncoding("Shift_JIS").GetByteCount(tmp) + new_line
 
-                ' A last line without a trailing break overshoots file_size by new_line bytes and
-                ' is not added as a row.
-                If cur_byte_count <= file_size Then
+                ' A last line without a trailing break ends new_line bytes past file_size. It is
+                ' still added as a row, and CMyMMFile maps only the bytes before the break.
+                If cur_byte_count <= file_size + new_line Then
                     r_cnt = r_cnt + 1
                     rowIndex(r_cnt) = New CMyData(cur_byte_count)
                     waitDlg.ProgressValue = cur_byte_count

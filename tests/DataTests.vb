@@ -136,6 +136,11 @@ Public Class ImportTests
             IO.File.WriteAllText(blank, "V,A" & vbCrLf & vbCrLf & "3.5,a" & vbCrLf & "4.5,b" & vbCrLf)
             Import(app, "tsmiImpMeasDataInt", blank, "3", "1")
             Assert.Equal({"3.5000", "4.5000", ""}, app.Ui(Function() {Ctl.DataGridView1(0, 0).Value, Ctl.DataGridView1(0, 1).Value, Ctl.DataGridView1(0, 2).Value}))
+            ' 最後の行に改行がないファイルも、最後の行まで取り込む
+            Dim last = IO.Path.Combine(dir, "last.csv")
+            IO.File.WriteAllText(last, "V,A" & vbCrLf & "6.5,a" & vbCrLf & "7.5,b")
+            Import(app, "tsmiImpMeasDataInt", last, "2", "1")
+            Assert.Equal({"6.5000", "7.5000", ""}, app.Ui(Function() {Ctl.DataGridView1(0, 0).Value, Ctl.DataGridView1(0, 1).Value, Ctl.DataGridView1(0, 2).Value}))
             ' 1 行目（見出し）の電圧欄は数値でない：メッセージを出し、何も取り込まない
             Import(app, "tsmiImpMeasDataInt", file, "1")
             Assert.True(app.MessageSeen("6列の1行目に不正な値があります"))
