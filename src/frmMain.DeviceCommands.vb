@@ -249,7 +249,7 @@ Partial Public Class frmMain
 
     ' CR(RES)
     Public Sub SetCr(ByVal res As Double)
-        pspPS(intDevAddr).dblPow = res
+        pspPS(intDevAddr).dblRes = res
         EnqueSend("RES " & res.ToString("F" & (CStr(pspPS(intDevAddr).intRes_Digit)), System.Globalization.CultureInfo.InvariantCulture), SendStateNum.WAIT_ACK)
 
     End Sub
